@@ -1,0 +1,4 @@
+Partial Class XtraReport1
+    Inherits DevExpress.XtraReports.UI.XtraReport
+
+End Class
