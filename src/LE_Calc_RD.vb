@@ -33,7 +33,7 @@ Public Class LE_Calc_RD
 
             ' Reads the shared cache, not m_RD, so an instance whose constructor stopped at the
             ' call limit still returns what another instance stored.
-            Return Results.Condition(m_Condition).RD
+            Return Results.Item(m_Condition).RD
         End Get
 
     End Property
@@ -56,9 +56,9 @@ Public Class LE_Calc_RD
 
         ' Comparing a Single to Nothing tests for 0, so an RD of 0 never counts as cached and is
         ' recalculated on each construction.
-        If Results.Condition(m_Condition).RD = Nothing Then
+        If Results.Item(m_Condition).RD = Nothing Then
             Calculate_RD()
-            Results.Condition(m_Condition).RD = m_RD
+            Results.Item(m_Condition).RD = m_RD
         End If
 
     End Sub

@@ -19,7 +19,7 @@ Public Class LE_Calc_SG
             End If
             Results.DebugAddEqOrder("SG PROPERTY")
 
-            Return Results.Condition(m_Condition).SG
+            Return Results.Item(m_Condition).SG
         End Get
     End Property
 
@@ -38,9 +38,9 @@ Public Class LE_Calc_SG
         End If
         Results.DebugAddEqOrder("SG New" & vbTab & CStr(m_Condition))
 
-        If Results.Condition(m_Condition).SG = Nothing Then
+        If Results.Item(m_Condition).SG = Nothing Then
             Calculate_SG()
-            Results.Condition(m_Condition).SG = m_SG
+            Results.Item(m_Condition).SG = m_SG
         End If
 
     End Sub

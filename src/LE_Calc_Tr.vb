@@ -19,7 +19,7 @@ Public Class LE_Calc_Tr
             End If
             Results.DebugAddEqOrder("Tr PROPERTY")
 
-            Return Results.Condition(m_Condition).Tr
+            Return Results.Item(m_Condition).Tr
         End Get
 
     End Property
@@ -39,9 +39,9 @@ Public Class LE_Calc_Tr
         End If
         Results.DebugAddEqOrder("Tr New" & vbTab & CStr(m_Condition))
 
-        If Results.Condition(m_Condition).Tr = Nothing Then
+        If Results.Item(m_Condition).Tr = Nothing Then
             Calculate_Tr()
-            Results.Condition(m_Condition).Tr = m_Tr
+            Results.Item(m_Condition).Tr = m_Tr
         End If
 
     End Sub

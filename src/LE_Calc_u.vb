@@ -18,7 +18,7 @@ Public Class LE_Calc_u
             End If
             Results.DebugAddEqOrder("u PROPERTY")
 
-            Return Results.Condition(m_Condition).Viscosity
+            Return Results.Item(m_Condition).Viscosity
         End Get
 
     End Property
@@ -38,9 +38,9 @@ Public Class LE_Calc_u
         End If
         Results.DebugAddEqOrder("u New" & vbTab & CStr(m_Condition))
 
-        If Results.Condition(m_Condition).Viscosity = Nothing Then
+        If Results.Item(m_Condition).Viscosity = Nothing Then
             Calculate_u()
-            Results.Condition(m_Condition).Viscosity = m_u
+            Results.Item(m_Condition).Viscosity = m_u
         End If
         Calculate_u()
 

@@ -43,7 +43,7 @@ Public Class clsResults
     ''' Maps a Condition to its stored results object. Assigning through this replaces the object,
     ''' so any reference taken earlier still points to the old one.
     ''' </summary>
-    Default Public Property Flowing(ByVal FlowCondition As Condition) As clsResultsEachCondition
+    Default Public Property Item(ByVal FlowCondition As Condition) As clsResultsEachCondition
         Get
             Select Case FlowCondition
                 Case Condition.Min : Return Min

@@ -598,17 +598,17 @@ L1:
                 Select Case FlowCondition
                     Case Condition.Min
                         If ConvertToPSIA(FormVariables.PressureMin) < Pv Then
-                            Results.Condition(Condition.Min).Error50 = True
+                            Results.Item(Condition.Min).Error50 = True
                             CheckForError50_51 = True
                         End If
                     Case Condition.Norm
                         If ConvertToPSIA(FormVariables.PressureNorm) < Pv Then
-                            Results.Condition(Condition.Norm).Error50 = True
+                            Results.Item(Condition.Norm).Error50 = True
                             CheckForError50_51 = True
                         End If
                     Case Condition.Max
                         If ConvertToPSIA(FormVariables.PressureMax) < Pv Then
-                            Results.Condition(Condition.Max).Error50 = True
+                            Results.Item(Condition.Max).Error50 = True
                             CheckForError50_51 = True
                         End If
                 End Select
@@ -626,17 +626,17 @@ L1:
         Select Case FlowCondition
             Case Condition.Min
                 If ConvertToR(FormVariables.TemperatureMin) < Tmelt Then
-                    Results.Condition(Condition.Min).Error51 = True
+                    Results.Item(Condition.Min).Error51 = True
                     CheckForError50_51 = True
                 End If
             Case Condition.Norm
                 If ConvertToR(FormVariables.TemperatureNorm) < Tmelt Then
-                    Results.Condition(Condition.Norm).Error51 = True
+                    Results.Item(Condition.Norm).Error51 = True
                     CheckForError50_51 = True
                 End If
             Case Condition.Max
                 If ConvertToR(FormVariables.TemperatureMax) < Tmelt Then
-                    Results.Condition(Condition.Max).Error51 = True
+                    Results.Item(Condition.Max).Error51 = True
                     CheckForError50_51 = True
                 End If
         End Select
