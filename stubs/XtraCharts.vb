@@ -744,7 +744,17 @@ Namespace DevExpress.XtraCharts
 
 End Namespace
 
+' DevExpress.Utils members that the chart and the report settings name.
 Namespace DevExpress.Utils
+    ''' <summary>A position in report units (hundredths of an inch).</summary>
+    Public Structure PointFloat
+        Public Property X As Single
+        Public Property Y As Single
+        Public Sub New(x As Single, y As Single)
+            Me.X = x : Me.Y = y
+        End Sub
+    End Structure
+
     Public Enum DefaultBoolean
         [True]
         [False]
