@@ -266,7 +266,7 @@ Partial Public Class frmMain
         Me.StatusStripUpdateDisplay1.AutoStart = True
     End Sub
 
-    Private Sub StatusStripUpdateDisplay1_UpdateReady(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StatusStripUpdateDisplay1_UpdateReady(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StatusStripUpdateDisplay1.UpdateReady
         ' The popup is shown on a Timer2 tick rather than inside the update event.
         Timer2.Enabled = True
     End Sub

@@ -98,9 +98,29 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
+    ''' <summary>A button that drops its DropDownControl down below itself when clicked.</summary>
     Public Class DropDownButton
         Inherits Button
+        Private m_dropDown As ToolStripDropDown
+        Public Property DropDownControl As Control
+        Protected Overrides Sub OnClick(e As EventArgs)
+            MyBase.OnClick(e)
+            If DropDownControl IsNot Nothing Then m_dropDown = DropDowns.Show(Me, DropDownControl, m_dropDown)
+        End Sub
     End Class
+
+    Friend Module DropDowns
+        ''' <summary>Shows content in a drop-down below owner (made on first use) and returns it.</summary>
+        Friend Function Show(owner As Control, content As Control, dropDown As ToolStripDropDown) As ToolStripDropDown
+            If dropDown Is Nothing Then
+                dropDown = New ToolStripDropDown With {.Padding = Padding.Empty}
+                dropDown.Items.Add(New ToolStripControlHost(content) With {.AutoSize = False, .Size = content.Size})
+            End If
+            content.Visible = True
+            dropDown.Show(owner, New Point(0, owner.Height))
+            Return dropDown
+        End Function
+    End Module
 
     Public Class SplitContainerControl
         Inherits SplitContainer
@@ -136,13 +156,7 @@ Namespace DevExpress.XtraEditors
         End Property
 
         Private Sub ShowPopup()
-            If m_popup Is Nothing Then Exit Sub
-            If m_dropDown Is Nothing Then
-                m_dropDown = New ToolStripDropDown With {.Padding = Padding.Empty}
-                m_dropDown.Items.Add(New ToolStripControlHost(m_popup) With {.AutoSize = False, .Size = m_popup.Size})
-            End If
-            m_popup.Visible = True
-            m_dropDown.Show(Me, New Point(0, Height))
+            If m_popup IsNot Nothing Then m_dropDown = DropDowns.Show(Me, m_popup, m_dropDown)
         End Sub
 
         Public Sub ClosePopup()
