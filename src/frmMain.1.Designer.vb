@@ -292,7 +292,7 @@ Partial Class frmMain
 
         ' Fluid page: fluid, operating conditions, fluid properties
         Me.GroupBox3.Text = "Fluid"
-        Me.GroupBox3.SetBounds(8, 6, 560, 112)
+        Me.GroupBox3.SetBounds(8, 6, 640, 112)
         Me.cboFluidName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Place(Me.GroupBox3, 10, 20, 130, Cap(Me.Label27, "Fluid Medium"), Me.cboFluidMedium, Cap(Me.chkCustomFluid, "Custom Fluid"))
         Place(Me.GroupBox3, 10, 50, 130, Cap(Me.Label26, "Fluid Type"), Me.cboFluidType)
@@ -304,14 +304,14 @@ Partial Class frmMain
         Me.txtFluidName.Visible = False
 
         Me.GroupBox1.Text = "Operating Conditions"
-        Me.GroupBox1.SetBounds(8, 124, 560, 142)
+        Me.GroupBox1.SetBounds(8, 124, 640, 142)
         Place(Me.GroupBox1, 10, 20, 130, Cap(Me.Label9, "Minimum Flow"), Me.txtFlowMin, Me.cboUnitsFlow)
         Place(Me.GroupBox1, 10, 50, 130, Cap(Me.Label10, "Maximum Flow"), Me.txtFlowMax)
-        Place(Me.GroupBox1, 418, 20, 130, Cap(Me.lblBase, "Flow Base"))
-        Place(Me.GroupBox1, 418, 42, 130, Me.cboBase)
-        Place(Me.GroupBox1, 418, 70, 130, Cap(Me.btnEditBase, "Base Conditions..."))
+        Place(Me.GroupBox1, 418, 20, 40, Cap(Me.lblBase, "Base"))
+        Place(Me.GroupBox1, 462, 20, 90, Me.cboBase)
+        Place(Me.GroupBox1, 558, 19, 72, Cap(Me.btnEditBase, "Base ▾"))
         Place(Me.GroupBox1, 10, 80, 130, Cap(Me.Label2, "Pressure"), Me.txtPressureNorm, Me.cboUnitsPressure)
-        Place(Me.GroupBox1, 350, 80, 60, Me.PopupContainerEdit1)
+        Place(Me.GroupBox1, 418, 80, 60, Me.PopupContainerEdit1)
         Place(Me.GroupBox1, 10, 110, 130, Cap(Me.Label8, "Temperature"), Me.txtTemperatureNorm, Me.cboUnitsTemperature)
         Me.btnEditBase.Visible = False
         ' Base conditions drop down from btnEditBase
@@ -331,7 +331,7 @@ Partial Class frmMain
         Me.PopupContainerEdit1.Text = "(G)"
 
         Me.GroupBox2.Text = "Fluid Properties"
-        Me.GroupBox2.SetBounds(8, 272, 560, 200)
+        Me.GroupBox2.SetBounds(8, 272, 640, 200)
         Place(Me.GroupBox2, 8, 20, 18, Me.rdoDensity)
         Place(Me.GroupBox2, 28, 20, 112, Cap(Me.lblDensity, "Density"), Me.txtDensityNorm, Me.cboUnitsDensity)
         Place(Me.GroupBox2, 28, 50, 112, Cap(Me.lblViscosity, "Viscosity"), Me.txtViscosityNorm, Me.cboUnitsViscosity)
@@ -345,12 +345,12 @@ Partial Class frmMain
         Place(Me.GroupBox2, 394, 110, 70, Cap(Me.Label1, "Base Z"), Me.txtZbase)
 
         Me.GroupBoxZ.Text = "Z Method"
-        Me.GroupBoxZ.SetBounds(576, 272, 220, 84)
-        Place(Me.GroupBoxZ, 10, 20, 200, Cap(Me.chkUseDefaultZmethod, "Use Default Method"))
-        Place(Me.GroupBoxZ, 10, 50, 200, Me.cboZmethod)
+        Me.GroupBoxZ.SetBounds(656, 272, 160, 84)
+        Place(Me.GroupBoxZ, 10, 20, 140, Cap(Me.chkUseDefaultZmethod, "Use Default Method"))
+        Place(Me.GroupBoxZ, 10, 50, 140, Me.cboZmethod)
         Me.chkUseDefaultZmethod.Checked = True
         Me.xTabPageFluid.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox3, Me.GroupBox1, Me.GroupBox2, Me.GroupBoxZ})
-        Place(Me.xTabPageFluid, 356, 480, 100, Cap(Me.btnClear, "Clear"), Cap(Me.btnNextFluid, "Next >"))
+        Place(Me.xTabPageFluid, 436, 480, 100, Cap(Me.btnClear, "Clear"), Cap(Me.btnNextFluid, "Next >"))
 
         ' Meter selection page: grid of models
         Me.colModel.Caption = "Model"
@@ -441,17 +441,69 @@ Partial Class frmMain
 
         ' Form
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1010, 600)
+        Me.ClientSize = New System.Drawing.Size(1010, 620)
         Me.KeyPreview = True
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Coriolis Meter Selection"
         Me.Controls.Add(Me.splitContainerControl)
         Me.Controls.Add(Me.StatusStrip1)
+        Me.splitContainerControl.Size = New System.Drawing.Size(1010, 578)
+        Me.splitContainerControl.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
         Me.splitContainerControl.SplitterDistance = 170
         Me.splitContainerControl.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
+    End Sub
+
+    ''' <summary>
+    ''' The chart of the graph page: eight series bound to GraphPointsArray (series i shows the
+    ''' points whose ID is i + 1), the error axis with its two cursor lines, the flow axis with its
+    ''' cursor, entered range, cut-off and DP-limit lines and the suggested-range strip, and the
+    ''' pressure-loss and Reynolds axes with a cursor line each. Parts start hidden as their check
+    ''' boxes start unchecked.
+    ''' </summary>
+    Private Sub InitializeChart()
+        Dim diagram As New DevExpress.XtraCharts.XYDiagram
+        Dim names = New String() {"Error +", "Error -", "Pressure Loss", "User Entered Flow Range", "Error Band +", "Error Band -", "Above advised max DP", "Reynolds"}
+        Dim colors = New Color() {Color.Navy, Color.Navy, Color.DarkOrange, Color.Green, Color.SteelBlue, Color.SteelBlue, Color.Red, Color.Purple}
+        diagram.AxisX.Title.Text = "Flow Rate"
+        diagram.AxisY.Title.Text = "Error (±%)"
+        diagram.SecondaryAxesY.Add(New DevExpress.XtraCharts.SecondaryAxisY("Pressure Loss") With {.Color = Color.DarkOrange})
+        diagram.SecondaryAxesY.Add(New DevExpress.XtraCharts.SecondaryAxisY("Reynolds") With {.Color = Color.Purple})
+        diagram.SecondaryAxesY(0).Title.Text = "Pressure Loss"
+        diagram.SecondaryAxesY(1).Title.Text = "Reynolds"
+        For Each lineName In New String() {"Cursor", "Flow Min", "Flow Max", "Cut-off", "DP Limit"}
+            diagram.AxisX.ConstantLines.Add(New DevExpress.XtraCharts.ConstantLine(lineName, 0.0))
+        Next
+        diagram.AxisX.ConstantLines(1).Color = Color.Green
+        diagram.AxisX.ConstantLines(2).Color = Color.Green
+        diagram.AxisX.Strips.Add(New DevExpress.XtraCharts.Strip("Suggested Range", 0.0, 0.0))
+        diagram.AxisY.ConstantLines.Add(New DevExpress.XtraCharts.ConstantLine("Cursor Error +", 0.0))
+        diagram.AxisY.ConstantLines.Add(New DevExpress.XtraCharts.ConstantLine("Cursor Error -", 0.0))
+        diagram.SecondaryAxesY(0).ConstantLines.Add(New DevExpress.XtraCharts.ConstantLine("Cursor DP", 0.0))
+        diagram.SecondaryAxesY(1).ConstantLines.Add(New DevExpress.XtraCharts.ConstantLine("Cursor Reynolds", 0.0))
+        For Each line In diagram.AxisX.ConstantLines.Concat(diagram.AxisY.ConstantLines).Concat(diagram.SecondaryAxesY.SelectMany(Function(a) a.ConstantLines))
+            line.Visible = False
+        Next
+        diagram.AxisX.Strips(0).Visible = False
+        diagram.SecondaryAxesY(1).Visible = False
+        Me.ChartControl1.Diagram = diagram
+
+        For i As Integer = 0 To 7
+            Dim series As New DevExpress.XtraCharts.Series(names(i), If(i = 4 OrElse i = 5 OrElse i = 6, DevExpress.XtraCharts.ViewType.Area, DevExpress.XtraCharts.ViewType.Line))
+            series.ArgumentDataMember = "FlowRate"
+            series.ValueDataMembers.Add("Y_Value")
+            series.DataFilters.Add(New DevExpress.XtraCharts.DataFilter("ID", "System.Int32", DevExpress.XtraCharts.DataFilterCondition.Equal, i + 1))
+            series.View.Color = colors(i)
+            If i = 2 OrElse i = 6 Then series.View.AxisY = diagram.SecondaryAxesY(0)
+            If i = 7 Then series.View.AxisY = diagram.SecondaryAxesY(1)
+            series.ShowInLegend = (i <> 5)
+            series.Visible = Not (i = 3 OrElse i = 6 OrElse i = 7)
+            Me.ChartControl1.Series.Add(series)
+        Next
+        Me.ChartControl1.Legend.Visible = False
+        Me.ChartControl1.DataSource = GraphPointsArray
     End Sub
 
     ''' <summary>Sets a caption and hands the control back, for use inside Place.</summary>

@@ -52,7 +52,6 @@ Namespace DevExpress.XtraTab
 
         Public Sub New()
             m_pages = New XtraTabPageCollection(Me)
-            Padding = New Padding(1, HeaderHeight, 1, 1)
             SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer, True)
         End Sub
 
@@ -72,6 +71,13 @@ Namespace DevExpress.XtraTab
                 m_selected = value
                 PagesChanged()
             End Set
+        End Property
+
+        ''' <summary>Pages fill the area below the header row.</summary>
+        Public Overrides ReadOnly Property DisplayRectangle As Rectangle
+            Get
+                Return New Rectangle(1, HeaderHeight + 1, Math.Max(0, Width - 2), Math.Max(0, Height - HeaderHeight - 2))
+            End Get
         End Property
 
         Friend Sub PagesChanged()
