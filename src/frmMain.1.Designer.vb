@@ -283,6 +283,9 @@ Partial Class frmMain
         Me.xTabPageOptions.Text = "Options"
         Me.xTabControl1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.xTabControl1.TabPages.AddRange(New DevExpress.XtraTab.XtraTabPage() {Me.xTabPageFluid, Me.xTabPageMeterSelection, Me.xTabPageGraph, Me.xTabPageGeneral, Me.xTabPageCustomer, Me.xTabPageMeterForm, Me.xTabPageMouse, Me.xTabPageCalculationResults, Me.xTabPageOptions})
+        For Each page In Me.xTabControl1.TabPages
+            page.Size = New System.Drawing.Size(832, 550)
+        Next
         Me.xTabPageMouse.PageVisible = False
         Me.xTabPageCalculationResults.PageVisible = False
 
@@ -369,6 +372,7 @@ Partial Class frmMain
             Me.GridView1.Columns.Add(gridColumns(i))
         Next
         Me.GridControl1.MainView = Me.GridView1
+        Me.GridControl1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
         Me.GridControl1.SetBounds(8, 8, 780, 460)
         Me.GridControl1.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom
         Me.xTabPageMeterSelection.Controls.Add(Me.GridControl1)

@@ -19,22 +19,33 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public ReadOnly Property Columns As New List(Of Global.DevExpress.XtraGrid.Columns.GridColumn)
         Public Property GridControl As GridControl
 
+        Private m_focused As Integer = 0
+
         ''' <summary>Index of the focused row in the data source; InvalidRowHandle when none.</summary>
         Public Property FocusedRowHandle As Integer
             Get
-                If GridControl Is Nothing OrElse GridControl.CurrentCellAddress.Y < 0 Then Return InvalidRowHandle
-                Return GridControl.CurrentCellAddress.Y
+                If m_focused < 0 OrElse m_focused >= DataRowCount Then Return InvalidRowHandle
+                Return m_focused
             End Get
             Set(value As Integer)
-                If GridControl Is Nothing OrElse value < 0 OrElse value >= GridControl.Rows.Count Then Exit Property
-                Dim col = GridControl.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
-                If col IsNot Nothing Then GridControl.CurrentCell = GridControl.Rows(value).Cells(col.Index)
+                m_focused = value
+                If GridControl IsNot Nothing Then GridControl.ShowFocusedRow()
             End Set
         End Property
 
+        ''' <summary>Set by the grid when the user moves to another row.</summary>
+        Friend Sub SetFocused(rowHandle As Integer)
+            m_focused = rowHandle
+        End Sub
+
+        ''' <summary>Rows in the data source (the grid's rows may not be built yet while it is hidden).</summary>
         Public ReadOnly Property DataRowCount As Integer
             Get
-                Return If(GridControl Is Nothing, 0, GridControl.Rows.Count)
+                If GridControl Is Nothing Then Return 0
+                Dim src = GridControl.DataSource
+                If TypeOf src Is ComponentModel.IListSource Then src = CType(src, ComponentModel.IListSource).GetList()
+                Dim list = TryCast(src, IList)
+                Return If(list Is Nothing, 0, list.Count)
             End Get
         End Property
 
@@ -98,9 +109,34 @@ Namespace DevExpress.XtraGrid
             MyBase.DataSource = ds
         End Sub
 
+        ''' <summary>Moves the grid's current row to the view's focused row, once the rows are there.</summary>
+        Friend Sub ShowFocusedRow()
+            If m_view Is Nothing Then Exit Sub
+            Dim row = m_view.FocusedRowHandle
+            Dim col = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+            If row >= 0 AndAlso row < Rows.Count AndAlso col IsNot Nothing Then CurrentCell = Rows(row).Cells(col.Index)
+        End Sub
+
+        Protected Overrides Sub OnDataBindingComplete(e As DataGridViewBindingCompleteEventArgs)
+            MyBase.OnDataBindingComplete(e)
+            ShowFocusedRow()
+        End Sub
+
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            MyBase.OnVisibleChanged(e)
+            If Visible Then ShowFocusedRow()
+        End Sub
+
+        Protected Overrides Sub OnCellMouseDown(e As DataGridViewCellMouseEventArgs)
+            MyBase.OnCellMouseDown(e)
+            If e.RowIndex >= 0 AndAlso m_view IsNot Nothing Then m_view.SetFocused(e.RowIndex)
+        End Sub
+
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             RaiseEvent ProcessGridKey(Me, e)
-            If Not e.Handled Then MyBase.OnKeyDown(e)
+            If e.Handled Then Exit Sub
+            MyBase.OnKeyDown(e)
+            If m_view IsNot Nothing AndAlso CurrentCellAddress.Y >= 0 Then m_view.SetFocused(CurrentCellAddress.Y)
         End Sub
     End Class
 End Namespace
