@@ -102,7 +102,7 @@ Public Class LE_Calc_C
         m_Km = m_A * Math.E ^ (m_B * m_Re)
         m_C_elbow = N * m_Kb * (1 / m_f) ^ 0.5 * DensityFactor
         m_C_straightrun = N * m_Ks * (1 / m_f) ^ 0.5 * DensityFactor
-        m_C_meter = N * m_Km * Df ^ 2 * DensityFactor * Y * DensityFactor
+        m_C_meter = N * m_Km * Df ^ 2 * DensityFactor * Y
         Results.DebugListAdd("- - -", m_Condition, "Km", m_Km)
         Results.DebugListAdd("- - -", m_Condition, "C_elbow", m_C_elbow)
         Results.DebugListAdd("- - -", m_Condition, "C_straightrun", m_C_straightrun)

@@ -36,13 +36,15 @@ Public Class LE_Calc_Y
 
         Results.DebugAddEqOrder("Y New" & vbTab & CInt(m_Condition))
 
-        ' The guard tests Z, not Y. When it passes, Y is stored as 1 and r as 0, since
-        ' Calculate_Y does not set m_r.
-        If Results.Item(m_Condition).Z = 0 Then
+        ' An uncached Y is stored as 1 and r as 0, since Calculate_Y does not set m_r. A cached Y
+        ' is taken into m_Y, so Y(0) returns it.
+        If Results.Item(m_Condition).Y = 0 Then
             Calculate_Y()
 
             Results.Item(m_Condition).Y = m_Y
             Results.Item(m_Condition).r = m_r
+        Else
+            m_Y = Results.Item(m_Condition).Y
         End If
 
     End Sub
@@ -74,8 +76,7 @@ Public Class LE_Calc_Y
                 Results.Item(m_Condition).Y = m_Y
             End If
 
-            ' Returns m_Y, not the cached value, so an instance whose constructor skipped the
-            ' calculation returns 0 until an iteration sets it.
+            ' Returns m_Y, which the constructor set to the cached value or 1.
             Return m_Y
 
         End Get

@@ -457,6 +457,7 @@ Partial Public Class frmMain
 
         End If
         If DB.IO(IOrowIndex).SGb = 11 Then Dim LeCalc_SGbase As New LE_Calc_SG(modPublic.Condition.Base)
+        If DB.IO(IOrowIndex).k = 11 Then Dim LeCalc_kNorm As New LE_Calc_k_IsentropicExp(modPublic.Condition.Norm)
 
 
         Dim PressureDPval As Single
