@@ -1,0 +1,81 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' J9 (meter form quick view with the Options tab's flow unit) and J10 (print preview), driven
+''' through frmMain under Xvfb: water 100 to 800 lb/h, the first suitable model, the graph viewed.
+''' </summary>
+Public Class MeterFormTests
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Private Shared Function Ctl(o As Object, name As String) As Object
+        Return o.GetType().GetProperty(name, Flags).GetValue(o)
+    End Function
+
+    Private Shared Function Ready() As frmMain
+        Dim f As New frmMain
+        f.Show()
+        Application.DoEvents()
+        Ctl(f, "cboFluidMedium").SelectedItem = "Liquid"
+        Ctl(f, "cboFluidType").SelectedItem = "Water"
+        Ctl(f, "txtFlowMin").Text = "100"
+        Ctl(f, "txtFlowMax").Text = "800"
+        Ctl(f, "txtPressureNorm").Text = "50"
+        Ctl(f, "txtTemperatureNorm").Text = "70"
+        Dim timer As Timer = Ctl(f, "Timer1")
+        GetType(Timer).GetMethod("OnTick", Flags).Invoke(timer, New Object() {EventArgs.Empty})
+        Ctl(f, "btnNextFluid").PerformClick()
+        Ctl(f, "btnNextMeterSelection").PerformClick()
+        Ctl(f, "txtProjectName").Text = "Plant 7"
+        Return f
+    End Function
+
+    ''' <summary>The report's volume flow column for a fresh XtraReport1 filled by frmMain.FillReport.</summary>
+    Private Shared Function VolumeColumn(f As frmMain) As Object
+        Dim rpt = Activator.CreateInstance(GetType(frmMain).Assembly.GetType("Coriolis.XtraReport1"))
+        GetType(frmMain).GetMethod("FillReport", Flags).Invoke(f, New Object() {rpt})
+        Return New With {.Unit = Ctl(rpt, "tbResultsVolumeFlowUnits").Text, .First = CDbl(Trim(Ctl(rpt, "tbResultsVolumeFlow1").Text)),
+                         .Project = Ctl(rpt, "tbProjectName").Text}
+    End Function
+
+    <Fact>
+    Public Sub Quick_view_shows_filled_report_with_chart_and_chosen_volume_unit()
+        Using f = Ready()
+            Ctl(f, "navBarControl").Items(5).Links(0).PerformClick()
+            Assert.Equal(5, Ctl(f, "xTabControl1").SelectedTabPageIndex)
+            Dim pages As List(Of Image) = Ctl(f, "PrintControl1").PrintingSystem.Pages
+            Assert.Single(pages)
+            ' Inside the chart's frame (report x 55, y 442 plus the top margin 25, 1.5 pixels a unit): its Gainsboro back colour.
+            Assert.Equal(Color.Gainsboro.ToArgb(), CType(pages(0), Bitmap).GetPixel(CInt((50 + 5) * 1.5), CInt((25 + 417) * 1.5)).ToArgb())
+
+            ' 100 lb/h of water (62.36 lb/ft3) is 0.2 gal/min, the default for a mass unit; the Options tab's choice then rules.
+            Dim conv As ComboBox = Ctl(f, "cboFlowUnitConversion")
+            Assert.Equal("gal/min", conv.Text)
+            Dim col = VolumeColumn(f)
+            Assert.Equal("Plant 7", col.Project)
+            Assert.Equal("gal/min", col.Unit)
+            Assert.InRange(CDbl(col.First), 0.199, 0.201)
+            conv.SelectedItem = "gal/h"
+            col = VolumeColumn(f)
+            Assert.Equal("gal/h", col.Unit)
+            Assert.InRange(CDbl(col.First), 11.9, 12.1)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Print_preview_opens_its_own_window_with_the_page()
+        Using f = Ready()
+            Dim before = Application.OpenForms.Count
+            Ctl(f, "navBarControl").Items(6).Links(0).PerformClick()
+            Dim preview = Application.OpenForms.Cast(Of Form).Last()
+            Try
+                Assert.Equal(before + 1, Application.OpenForms.Count)
+                Dim pc = preview.Controls.OfType(Of DevExpress.XtraPrinting.Control.PrintControl).Single()
+                Assert.Single(pc.PrintingSystem.Pages)
+            Finally
+                preview.Close()
+            End Try
+        End Using
+    End Sub
+End Class
