@@ -444,6 +444,7 @@ Partial Class frmMain
         Next
 
         ' Form
+        NameControls()
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1010, 620)
         Me.KeyPreview = True
@@ -508,6 +509,17 @@ Partial Class frmMain
         Next
         Me.ChartControl1.Legend.Visible = False
         Me.ChartControl1.DataSource = GraphPointsArray
+    End Sub
+
+    ''' <summary>
+    ''' Names every control after its field, as a designer does: the .bmi files that Save As
+    ''' writes and Open reads use the control names as their keys.
+    ''' </summary>
+    Private Sub NameControls()
+        For Each field In GetType(frmMain).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Dim ctl = TryCast(field.GetValue(Me), Control)
+            If ctl IsNot Nothing AndAlso field.Name.StartsWith("_") Then ctl.Name = field.Name.Substring(1)
+        Next
     End Sub
 
     ''' <summary>Sets a caption and hands the control back, for use inside Place.</summary>

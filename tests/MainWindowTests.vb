@@ -1,0 +1,170 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' The main window's jobs driven through frmMain as the program joins it (run under Xvfb). Only
+''' paths that open no message box are driven.
+''' </summary>
+<Collection("Program state")>
+Public Class MainWindowTests
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Private Shared Function Ctl(Of T)(f As frmMain, name As String) As T
+        Return CType(GetType(frmMain).GetProperty(name, Flags).GetValue(f), T)
+    End Function
+
+    ''' <summary>Calls a non-public method, e.g. a control's OnKeyPress, as the control would.</summary>
+    Private Shared Sub Raise(target As Object, method As String, ParamArray args() As Object)
+        target.GetType().GetMethod(method, Flags, Nothing, args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(target, args)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the window as the program does (fresh results, which the window's table is made
+    ''' from once per start), runs the job, then closes it as the user would.
+    ''' </summary>
+    Private Shared Sub Run(job As Action(Of frmMain))
+        Results = New clsResults
+        FormVariables = New clsFormVariables
+        Dim f As New frmMain
+        f.Show()
+        Application.DoEvents()
+        Try
+            job(f)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Fills the fluid page for water and runs one tick of the live recalculation.</summary>
+    Private Shared Sub EnterWater(f As frmMain)
+        Ctl(Of ComboBox)(f, "cboFluidMedium").SelectedItem = "Liquid"
+        Ctl(Of ComboBox)(f, "cboFluidType").SelectedItem = "Water"
+        Ctl(Of Control)(f, "txtFlowMin").Text = "100"
+        Ctl(Of Control)(f, "txtFlowMax").Text = "2000"
+        Ctl(Of Control)(f, "txtPressureNorm").Text = "50"
+        Ctl(Of Control)(f, "txtTemperatureNorm").Text = "70"
+        Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub Start_loads_units_version_and_first_page()
+        Run(Sub(f)
+            Assert.Contains("   v" & Application.ProductVersion & ".", f.Text)
+            Assert.NotEmpty(Ctl(Of ComboBox)(f, "cboUnitsFlow").Items)
+            Assert.Equal(0, Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1").SelectedTabPageIndex)
+            Dim update = Ctl(Of Kjs.AppLife.Update.Controller.StatusStripUpdateDisplay)(f, "StatusStripUpdateDisplay1")
+            Assert.Contains(Ctl(Of Kjs.AppLife.Update.Controller.UpdateController)(f, "UpdateController1").Version.ToString(), update.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Liquid_page_computes_properties_then_grid_and_graph_follow()
+        Run(Sub(f)
+            EnterWater(f)
+            Assert.InRange(CDbl(Ctl(Of Control)(f, "txtDensityNorm").Text), 62, 62.5)
+            Assert.True(Ctl(Of Button)(f, "btnNextFluid").Enabled)
+
+            Ctl(Of Button)(f, "btnNextFluid").PerformClick()
+            Dim view = Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "GridView1")
+            Assert.Equal(1, Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1").SelectedTabPageIndex)
+            Assert.Equal(DB.CoriolisProperties.Length, view.DataRowCount)
+
+            ' Space moves to the next model; a click picks the focused one.
+            view.FocusedRowHandle = 0
+            Dim grid = Ctl(Of DevExpress.XtraGrid.GridControl)(f, "GridControl1")
+            Raise(grid, "OnKeyDown", New KeyEventArgs(Keys.Space))
+            Assert.Equal(1, view.FocusedRowHandle)
+            Raise(grid, "OnClick", EventArgs.Empty)
+            Assert.Equal(DB.CoriolisProperties(1).ModelNo, Results.MeterModel)
+
+            Ctl(Of Button)(f, "btnNextMeterSelection").PerformClick()
+            Dim chart = Ctl(Of DevExpress.XtraCharts.ChartControl)(f, "ChartControl1")
+            Assert.Equal(2, Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1").SelectedTabPageIndex)
+            Assert.NotEmpty(chart.Series(0).Points)
+            chart.Refresh()
+            Raise(chart, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, chart.Width \ 2, chart.Height \ 2, 0))
+            Assert.True(IsNumeric(Ctl(Of Control)(f, "lblCursorFlow").Text))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Numeric_boxes_take_digits_one_separator_and_escape_restores()
+        Run(Sub(f)
+            Dim box = Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "txtFlowMin")
+            Dim sep = Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator(0)
+            Raise(box, "OnEnter", EventArgs.Empty)
+            box.Text = "1" & sep & "5"
+            For Each ch In New Char() {"x"c, sep, "7"c}
+                Dim e As New KeyPressEventArgs(ch)
+                Raise(box, "OnKeyPress", e)
+                Assert.Equal(ch <> "7"c, e.Handled)
+            Next
+            Raise(box, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
+            Assert.Equal("", box.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Nav_links_pages_and_group_captions()
+        Run(Sub(f)
+            Dim nav = Ctl(Of DevExpress.XtraNavBar.NavBarControl)(f, "navBarControl")
+            Dim tabs = Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1")
+            nav.Items(3).Links(0).PerformClick()
+            Assert.Equal(3, tabs.SelectedTabPageIndex)
+            Assert.True(tabs.TabPages(4).PageVisible)
+            Assert.False(tabs.TabPages(0).PageVisible)
+            Ctl(Of Button)(f, "btnNextGeneral").PerformClick()
+            Assert.Equal(4, tabs.SelectedTabPageIndex)
+            Ctl(Of Button)(f, "btnBackCustomer").PerformClick()
+            Assert.Equal(3, tabs.SelectedTabPageIndex)
+
+            ' A click on a group caption (found by the mouse-move hit test) collapses the group.
+            Raise(nav, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 10, 5, 0))
+            Raise(nav, "OnClick", EventArgs.Empty)
+            Assert.False(nav.Groups(0).Expanded)
+
+            Ctl(Of Button)(f, "btnFillDate").PerformClick()
+            Assert.Equal(Today.ToShortDateString, Ctl(Of TextBox)(f, "txtDate").Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Alt_D_toggles_calculation_results_page()
+        Run(Sub(f)
+            Dim tabs = Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1")
+            Raise(f, "OnKeyDown", New KeyEventArgs(Keys.D Or Keys.Alt))
+            Assert.True(tabs.TabPages(7).PageVisible)
+            Assert.Equal(7, tabs.SelectedTabPageIndex)
+            Raise(f, "OnKeyDown", New KeyEventArgs(Keys.D Or Keys.Alt))
+            Assert.False(tabs.TabPages(7).PageVisible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub New_calculation_and_custom_fluid_menu_items()
+        Run(Sub(f)
+            EnterWater(f)
+            Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "BarButtonItem1").PerformClick()
+            Assert.Equal("", Ctl(Of Control)(f, "txtFlowMin").Text)
+            Assert.Equal(-1, Ctl(Of ComboBox)(f, "cboFluidType").SelectedIndex)
+
+            ' Edit fluid properties makes a custom fluid: density is entered, SG is filled in.
+            Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iEditFluidProperties").PerformClick()
+            Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
+            Assert.True(Ctl(Of RadioButton)(f, "rdoDensity").Checked)
+            Assert.False(Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "txtDensityNorm").Properties.ReadOnly)
+            Assert.True(Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "txtSpgNorm").Properties.ReadOnly)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Closing_saves_unit_choices_for_the_next_start()
+        Dim other As Integer
+        Run(Sub(f)
+                Dim dp = Ctl(Of ComboBox)(f, "cboUnitsDP")
+                other = If(dp.SelectedIndex = 1, 2, 1)
+                dp.SelectedIndex = other
+            End Sub)
+        Run(Sub(f) Assert.Equal(other, Ctl(Of ComboBox)(f, "cboUnitsDP").SelectedIndex))
+    End Sub
+End Class
