@@ -45,6 +45,8 @@ Public Class LE_Calc_hw
     Private Sub Calculate_hw()
         Dim LE_Calc_FlowRate As New LE_Calc_FlowRate(m_Condition)
         Dim Q As Single = LE_Calc_FlowRate.FlowRate
+        ' No flow, no loss (the friction factor 64 / Re has no value at Re = 0).
+        If Q = 0 Then Exit Sub
         Dim LE_Calc_C As New LE_Calc_C(m_Condition)
 
         m_DP_Elbow = (Q / LE_Calc_C.C_elbow) ^ 2
