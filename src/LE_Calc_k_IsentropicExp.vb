@@ -76,7 +76,7 @@ Public Class LE_Calc_k_IsentropicExp
             Next
         End If
 
-        ' Ideal gas: Cv = Cp - R, so k = (Cp/R) / (Cp/R - 1). Air at 527.67 °R: Cp/R = 3.503, k = 1.400.
+        ' Ideal gas: Cv = Cp - R, so k = (Cp/R) / (Cp/R - 1). Air at 527.67 °R: Cp/R = 3.498, k = 1.400.
         Dim CpR As Single = A + B * T + C * T ^ 2 + D * T ^ 3 + E * T ^ 4
         m_k = CpR / (CpR - 1)
         Results.DebugListAdd("", m_Condition, "Cp/R (ideal gas)", CpR)

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ''' The calculation engine as frmMain drives it: Calculate, FindGridErrors and CalculateDPcurve set
 ''' FormVariables and Results and build the LE_Calc classes in this order.
 ''' </summary>
-<Collection("Program globals")>
+<Collection("Program state")>
 Public Class CalcTests
 
     ''' <summary>The shipped database through the program's own loader, once. Fill reads it beside the
