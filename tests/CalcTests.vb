@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' The calculation engine as frmMain drives it: Calculate, FindGridErrors and CalculateDPcurve set
@@ -11,18 +10,10 @@ Public Class CalcTests
     ''' <summary>The shipped database through the program's own loader, once. Fill reads it beside the
     ''' running exe (Application.StartupPath); a missing file would open Fill's message box, so it is
     ''' checked first.</summary>
-    Private Shared Sub LoadDb()
-        If DB.FlowParameters IsNot Nothing Then Exit Sub
-        Dim Csv As String = Application.StartupPath & "\Database\EllenixSetup.csv"
-        Assert.True(File.Exists(Csv), "Database not beside the test runner (MONO_IOMAP=all?): " & Csv)
-        Dim Loader As New clsLoadDB
-        Loader.Fill()
-    End Sub
-
     ''' <summary>The inputs as ReadForm leaves them: one operating point, min and max copied from norm.</summary>
     Private Shared Function Form(Medium As String, Fluid As String, UnitsFlow As String, FlowMin As Single, FlowMax As Single,
                                  PressureGauge As Single, TemperatureF As Single) As clsFormVariables
-        LoadDb()
+        DatabaseTests.LoadShippedDatabase()
         Dim f As New clsFormVariables
         With f
             .CustomFluidProperties = False : .CustomFluidDataInputType = "DENSITY"

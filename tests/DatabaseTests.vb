@@ -3,22 +3,24 @@ Imports System.IO
 ''' <summary>
 ''' The database the program ships, loaded through clsLoadDB.Fill as frmMain_Load loads it.
 ''' </summary>
+<Collection("Program state")>
 Public Class DatabaseTests
 
     ''' <summary>
     ''' Loads the shipped database once into the Shared DB tables, as the program does at start.
     ''' </summary>
     Public Shared Sub LoadShippedDatabase()
-        If DB.FlowParameters Is Nothing Then
-            Dim ldb As New clsLoadDB
-            ldb.Fill()
-        End If
+        If DB.FlowParameters IsNot Nothing Then Exit Sub
+        ' Fill would open a message box (which waits for a click) when the file is missing.
+        Dim Csv As String = Application.StartupPath & "\Database\EllenixSetup.csv"
+        Assert.True(File.Exists(Csv), "Database not beside the test runner (MONO_IOMAP=all?): " & Csv)
+        Dim ldb As New clsLoadDB
+        ldb.Fill()
     End Sub
 
     <Fact>
     Public Sub StartLoadsWhatTheWindowNeeds()
         LoadShippedDatabase()
-        Assert.True(File.Exists(Application.StartupPath & "\Database\EllenixSetup.csv"))
         Assert.True(DB.FlowParameters.Length >= 10)
         Assert.Contains(DB.FlowParameters, Function(f) f.FileID = 2 And Not f.Volume)
         Assert.True(DB.CoriolisProperties.Length >= 3)

@@ -21,11 +21,9 @@ Public Class SteamTests
     ''' </summary>
     <Fact>
     Public Sub SteamJob_DensityViscosityAndSaturationBackCalcInUserUnits()
-        DB.PressureParameters = {New clsPressureParameter With {.Units = "bar", .C5 = 14.5037738F}}
-        DB.DensityParameters = {New clsDensityParameter With {.Units = "kg/m3", .C4 = 0.06242796F}}
-        DB.ViscosityParameters = {New clsViscosityParameter With {.Units = "cP", .C7 = 1}}
+        DatabaseTests.LoadShippedDatabase()
         FormVariables = New clsFormVariables With {.FluidMedium = "Steam", .FluidType = "Superheated Steam",
-            .UnitsTemperature = "°C", .UnitsPressure = "bar", .UnitsDensity = "kg/m3", .UnitsViscosity = "cP",
+            .UnitsTemperature = "°C", .UnitsPressure = "bar", .UnitsDensity = "kg/m³", .UnitsViscosity = "cP",
             .PressureGauge = False, .BaseUnitSelection = "SI", .BasePressure = 14.696F, .BaseTemperature = 60,
             .TemperatureNorm = 250, .PressureNorm = 10}
         Results.Clear()
