@@ -358,10 +358,10 @@ Public Class LE_Calc_Density
 
             Case modPublic.Condition.Base
                 If modPublic.FormVariables.BaseUnitSelection = "Metric" = True Then
-                    T = CSng(1.8 * modPublic.FormVariables.BaseTemperature + 491.67)
+                    T = CSng(modPublic.FormVariables.BaseTemperature + 273.15)
                     P = CSng(modPublic.FormVariables.BasePressure * 0.14503773801)
                 Else
-                    T = CSng(modPublic.FormVariables.BaseTemperature + 459.67)
+                    T = CSng((modPublic.FormVariables.BaseTemperature + 459.67) / 1.8)
                     P = modPublic.FormVariables.BasePressure
                 End If
         End Select
@@ -379,9 +379,9 @@ Public Class LE_Calc_Density
                 ' MPa back to psia.
                 R4PressureResults = CSng(R4PressureResults / 0.006894757)
                 If modPublic.FormVariables.PressureGauge = True Then
-                    ' For gauge input the base pressure is subtracted, so the value is shown as
-                    ' gauge.
-                    R4PressureResults = R4PressureResults - modPublic.FormVariables.BasePressure
+                    ' For gauge input the base pressure (in psia, as ConvertToPSIA adds it) is
+                    ' subtracted, so the value is shown as gauge.
+                    R4PressureResults = R4PressureResults - modPublic.ConvertToPSIA(0)
                 End If
                 R4PressureResults = modPublic.ConvertPSIAtoSelectedUnits(R4PressureResults)
                 modPublic.Results.Item(m_Condition).SteamR4Pressure = R4PressureResults

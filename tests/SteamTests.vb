@@ -38,6 +38,20 @@ Public Class SteamTests
         Near(5.158318992691102, New LE_Calc_Density(Condition.Norm).Density, 0.00001)
         Near(10.026346095795537, Results(Condition.Norm).SteamR4Pressure, 0.00001)
         Near(0.014985207182621162, New LE_Calc_u(Condition.Norm).u, 0.00001)
+        ' Gauge input shows the pressure less the base pressure (metric base in kPa), and the base
+        ' condition (60 °F, 14.696 psia) is liquid water.
+        FormVariables.PressureGauge = True
+        FormVariables.BaseUnitSelection = "Metric"
+        FormVariables.BasePressure = 101.325
+        Results.Clear()
+        Dim Unused As New LE_Calc_Density(Condition.Norm)
+        Near(9.013095688120957, Results(Condition.Norm).SteamR4Pressure, 0.00001)
+        FormVariables.BaseUnitSelection = "SI"
+        FormVariables.BasePressure = 14.696F
+        FormVariables.FluidType = "Superheated Steam"
+        Near(999.0155720907919, New LE_Calc_Density(Condition.Base).Density, 0.00001)
+        FormVariables.PressureGauge = False
+        FormVariables.FluidType = "Saturated Steam"
 
         ' Saturated, pressure given: the temperature box gets the saturation temperature in °C.
         FormVariables.FluidName = "Pressure"
