@@ -49,7 +49,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Start_loads_units_version_and_first_page()
         Run(Sub(f)
-            Assert.Contains("   v" & Application.ProductVersion & ".", f.Text)
+            Assert.Matches("   v[0-9.]+\." & DB.VersionMajor & "\." & DB.VersionMinor & "$", f.Text)
             Assert.NotEmpty(Ctl(Of ComboBox)(f, "cboUnitsFlow").Items)
             Assert.Equal(0, Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1").SelectedTabPageIndex)
             Dim update = Ctl(Of Kjs.AppLife.Update.Controller.StatusStripUpdateDisplay)(f, "StatusStripUpdateDisplay1")
