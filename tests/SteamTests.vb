@@ -21,11 +21,9 @@ Public Class SteamTests
     ''' </summary>
     <Fact>
     Public Sub SteamJob_DensityViscosityAndSaturationBackCalcInUserUnits()
-        DB.PressureParameters = {New clsPressureParameter With {.Units = "bar", .C5 = 14.5037738F}}
-        DB.DensityParameters = {New clsDensityParameter With {.Units = "kg/m3", .C4 = 0.06242796F}}
-        DB.ViscosityParameters = {New clsViscosityParameter With {.Units = "cP", .C7 = 1}}
+        DatabaseTests.LoadShippedDatabase()
         FormVariables = New clsFormVariables With {.FluidMedium = "Steam", .FluidType = "Superheated Steam",
-            .UnitsTemperature = "°C", .UnitsPressure = "bar", .UnitsDensity = "kg/m3", .UnitsViscosity = "cP",
+            .UnitsTemperature = "°C", .UnitsPressure = "bar", .UnitsDensity = "kg/m³", .UnitsViscosity = "cP",
             .PressureGauge = False, .BaseUnitSelection = "SI", .BasePressure = 14.696F, .BaseTemperature = 60,
             .TemperatureNorm = 250, .PressureNorm = 10}
         Results.Clear()
@@ -40,6 +38,20 @@ Public Class SteamTests
         Near(5.158318992691102, New LE_Calc_Density(Condition.Norm).Density, 0.00001)
         Near(10.026346095795537, Results(Condition.Norm).SteamR4Pressure, 0.00001)
         Near(0.014985207182621162, New LE_Calc_u(Condition.Norm).u, 0.00001)
+        ' Gauge input shows the pressure less the base pressure (metric base in kPa), and the base
+        ' condition (60 °F, 14.696 psia) is liquid water.
+        FormVariables.PressureGauge = True
+        FormVariables.BaseUnitSelection = "Metric"
+        FormVariables.BasePressure = 101.325
+        Results.Clear()
+        Dim Unused As New LE_Calc_Density(Condition.Norm)
+        Near(9.013095688120957, Results(Condition.Norm).SteamR4Pressure, 0.00001)
+        FormVariables.BaseUnitSelection = "SI"
+        FormVariables.BasePressure = 14.696F
+        FormVariables.FluidType = "Superheated Steam"
+        Near(999.0155720907919, New LE_Calc_Density(Condition.Base).Density, 0.00001)
+        FormVariables.PressureGauge = False
+        FormVariables.FluidType = "Saturated Steam"
 
         ' Saturated, pressure given: the temperature box gets the saturation temperature in °C.
         FormVariables.FluidName = "Pressure"
