@@ -113,7 +113,7 @@ Namespace DevExpress.XtraGrid
         Friend Sub ShowFocusedRow()
             If m_view Is Nothing Then Exit Sub
             Dim row = m_view.FocusedRowHandle
-            Dim col = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+            Dim col = Columns.Cast(Of DataGridViewColumn).FirstOrDefault(Function(c) c.Visible)
             If row >= 0 AndAlso row < Rows.Count AndAlso col IsNot Nothing Then CurrentCell = Rows(row).Cells(col.Index)
         End Sub
 
