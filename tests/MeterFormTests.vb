@@ -6,6 +6,7 @@ Imports System.Windows.Forms
 ''' J9 (meter form quick view with the Options tab's flow unit) and J10 (print preview), driven
 ''' through frmMain under Xvfb: water 100 to 800 lb/h, the first suitable model, the graph viewed.
 ''' </summary>
+<Collection("Program state")>
 Public Class MeterFormTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
@@ -14,6 +15,8 @@ Public Class MeterFormTests
     End Function
 
     Private Shared Function Ready() As frmMain
+        Results = New clsResults
+        FormVariables = New clsFormVariables
         Dim f As New frmMain
         f.Show()
         Application.DoEvents()
@@ -23,10 +26,12 @@ Public Class MeterFormTests
         Ctl(f, "txtFlowMax").Text = "800"
         Ctl(f, "txtPressureNorm").Text = "50"
         Ctl(f, "txtTemperatureNorm").Text = "70"
-        Dim timer As Timer = Ctl(f, "Timer1")
-        GetType(Timer).GetMethod("OnTick", Flags).Invoke(timer, New Object() {EventArgs.Empty})
+        Dim tick = Sub() GetType(Timer).GetMethod("OnTick", Flags).Invoke(Ctl(f, "Timer1"), New Object() {EventArgs.Empty})
+        tick()
         Ctl(f, "btnNextFluid").PerformClick()
         Ctl(f, "btnNextMeterSelection").PerformClick()
+        ' The live recalculation runs again after the graph (which leaves Results at its last curve point).
+        tick()
         Ctl(f, "txtProjectName").Text = "Plant 7"
         Return f
     End Function
