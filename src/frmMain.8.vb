@@ -356,11 +356,9 @@ Partial Public Class frmMain
         Dim DensityConverter As Single
         Dim C1 As Single
         Dim C2 As Single
-        Dim resultsDensity As Single
-        ' Both densities are taken from FormVariables.DensityNorm up front. The imperial branches
-        ' use the lbm/ft3 value and the metric branches the kg/m3 value.
+        ' The density is taken from FormVariables.DensityNorm up front, in lbm/ft3, as every flow
+        ' unit's C1 and C2 count from ft3/min or lbm/min, metric units too.
         DensityConverter = modPublic.ConvertDensityToLbmFt3(modPublic.FormVariables.DensityNorm)
-        resultsDensity = modPublic.ConvertDensityToKg_m3(modPublic.FormVariables.DensityNorm)
 
         ' This code locates the good unit for flowrate
         If Not DB.FlowParameters Is Nothing Then
@@ -376,20 +374,15 @@ Partial Public Class frmMain
 
         If Volume = True And Metric = True Then ' cboFlowUnitConversion = Ft3/min or Ft3/s in MODES or Nm3/h
             GetFlowRateMassVolumeConversion = modPublic.ConvertFlowToFt3m_Lbm(FlowPt) ' to gain Ft3/min or Ft3/s in Modes 
-            ' 0.0283168 is cubic metres per cubic foot. Example: 10 from the first step becomes
-            ' 0.283168, and with 1000 kg/m3 gives 283.168 before C1 and C2.
-            GetFlowRateMassVolumeConversion = GetFlowRateMassVolumeConversion * 0.0283168  ' to gain ft3/min or ft3/s in m3/h or m3/s
-            GetFlowRateMassVolumeConversion = GetFlowRateMassVolumeConversion * resultsDensity ' to gain  kg/h 
+            GetFlowRateMassVolumeConversion = GetFlowRateMassVolumeConversion * DensityConverter ' to gain lbm/min, which C1 and C2 take to kg/h
         ElseIf Volume = True And Metric = False Then ' cboFlowUnitConversion = Ft3/min or Ft3/s in MODES or Nm3/h
             GetFlowRateMassVolumeConversion = modPublic.ConvertFlowToFt3m_Lbm(FlowPt)
             GetFlowRateMassVolumeConversion = GetFlowRateMassVolumeConversion * DensityConverter
         ElseIf Volume = False And Metric = True Then ' cboFlowUnitConversion = Lb/min or Lb/s in MODES or Kg/h or Kg/s 
             GetFlowRateMassVolumeConversion = modPublic.ConvertFlowToFt3m_Lbm(FlowPt)
-            ' 0.4535924 is kilograms per pound. Example: 10 becomes 4.535924, and divided by 1000
-            ' kg/m3 gives 0.004536. A density of 0 makes this Single division return Infinity or
-            ' NaN rather than throw.
-            GetFlowRateMassVolumeConversion = GetFlowRateMassVolumeConversion * 0.4535924
-            GetFlowRateMassVolumeConversion = GetFlowRateMassVolumeConversion / resultsDensity
+            ' lbm/min to ft3/min, which C1 and C2 take to m3/h. A density of 0 makes this Single
+            ' division return Infinity or NaN rather than throw.
+            GetFlowRateMassVolumeConversion = GetFlowRateMassVolumeConversion / DensityConverter
         ElseIf Volume = False And Metric = False Then ' cboFlowUnitConversion = Lb/h in MODES 
             GetFlowRateMassVolumeConversion = modPublic.ConvertFlowToFt3m_Lbm(FlowPt)
             ' A density of 0 here also gives Infinity or NaN.

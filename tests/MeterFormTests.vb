@@ -14,7 +14,7 @@ Public Class MeterFormTests
         Return o.GetType().GetProperty(name, Flags).GetValue(o)
     End Function
 
-    Private Shared Function Ready() As frmMain
+    Private Shared Function Ready(Optional FlowUnit As String = "lb/h") As frmMain
         Results = New clsResults
         FormVariables = New clsFormVariables
         Dim f As New frmMain
@@ -22,6 +22,7 @@ Public Class MeterFormTests
         Application.DoEvents()
         Ctl(f, "cboFluidMedium").SelectedItem = "Liquid"
         Ctl(f, "cboFluidType").SelectedItem = "Water"
+        Ctl(f, "cboUnitsFlow").SelectedItem = FlowUnit
         Ctl(f, "txtFlowMin").Text = "100"
         Ctl(f, "txtFlowMax").Text = "800"
         Ctl(f, "txtPressureNorm").Text = "50"
@@ -65,6 +66,16 @@ Public Class MeterFormTests
             col = VolumeColumn(f)
             Assert.Equal("gal/h", col.Unit)
             Assert.InRange(CDbl(col.First), 11.9, 12.1)
+        End Using
+    End Sub
+
+    ''' <summary>A metric mass entry goes to the metric volume unit: 100 kg/h of water is 0.1 m3/h.</summary>
+    <Fact>
+    Public Sub Metric_mass_entry_converts_to_metric_volume()
+        Using f = Ready("kg/h")
+            Dim col = VolumeColumn(f)
+            Assert.Equal("m³/h", col.Unit)
+            Assert.InRange(CDbl(col.First), 0.0999, 0.1003)
         End Using
     End Sub
 
