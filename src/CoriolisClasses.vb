@@ -40,44 +40,10 @@ Public Class clsLiquidProperty
 
 End Class
 ''' <summary>
-''' A GAS row of the database; it has the LIQUID row's layout.
+''' A GAS row of the database; it has the LIQUID row's layout and fields.
 ''' </summary>
 Public Class clsGasProperty
-    Public Active As Boolean
-    Public FluidCode As Int16
-    Public Name1 As String
-    Public Name2 As String
-    Public Title As String
-    Public MolWeight As Single
-    Public FileID As Int16
-
-    Public Tc As Single
-    Public Pc As Single
-    Public AcentricFactor As Single
-    Public Zc As Single
-
-    Public Liq_A As Single
-    Public Liq_B As Single
-    Public Liq_C As Single
-    Public Liq_D As Single
-    Public Gas_A As Single
-    Public Gas_B As Single
-    Public Gas_C As Single
-
-    Public Tboil As Single
-    Public Tmelt As Single
-    Public Pv_A As Single
-    Public Pv_B As Single
-    Public Pv_C As Single
-    Public Pv_D As Single
-    Public Pv_E As Single
-
-    Public Cp_A As Single
-    Public Cp_B As Single
-    Public Cp_C As Single
-    Public Cp_D As Single
-    Public Cp_E As Single
-
+    Inherits clsLiquidProperty
 End Class
 Public Class clsDensityParameter
     Public Units As String

@@ -55,29 +55,25 @@ Public Class clsPipeTable
 
     Public ReadOnly Property GetMaterialA() As Single
         Get
-            If SelectedMaterial() Is Nothing Then Return 0
-            Return SelectedMaterial.A
+            Return If(SelectedMaterial() Is Nothing, 0, SelectedMaterial.A)
         End Get
     End Property
 
     Public ReadOnly Property GetMaterialB() As Single
         Get
-            If SelectedMaterial() Is Nothing Then Return 0
-            Return SelectedMaterial.B
+            Return If(SelectedMaterial() Is Nothing, 0, SelectedMaterial.B)
         End Get
     End Property
 
     Public ReadOnly Property GetMaterialC() As Single
         Get
-            If SelectedMaterial() Is Nothing Then Return 0
-            Return SelectedMaterial.C
+            Return If(SelectedMaterial() Is Nothing, 0, SelectedMaterial.C)
         End Get
     End Property
 
     Public ReadOnly Property GetMaterialD() As Single
         Get
-            If SelectedMaterial() Is Nothing Then Return 0
-            Return SelectedMaterial.D
+            Return If(SelectedMaterial() Is Nothing, 0, SelectedMaterial.D)
         End Get
     End Property
 

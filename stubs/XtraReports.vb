@@ -28,13 +28,14 @@ Namespace DevExpress.XtraReports.UI
         Public Property UseBackColor As Boolean = True
     End Class
 
-    Public Class XRControlCollection
-        Inherits List(Of XRControl)
+    ''' <summary>A control's children (controls, table rows, row cells): each added one gets the owner as its Parent.</summary>
+    Public Class XRControlCollection(Of T As XRControl)
+        Inherits List(Of T)
         Private ReadOnly m_Owner As XRControl
         Public Sub New(owner As XRControl)
             m_Owner = owner
         End Sub
-        Public Overloads Sub AddRange(controls As XRControl())
+        Public Overloads Sub AddRange(controls As T())
             For Each c In controls
                 c.Parent = m_Owner
             Next
@@ -59,10 +60,10 @@ Namespace DevExpress.XtraReports.UI
         Public Property ForeColor As Color = Color.Black
         Public ReadOnly Property StylePriority As New StylePriority
         Public Property Parent As XRControl
-        Public ReadOnly Property Controls As XRControlCollection
+        Public ReadOnly Property Controls As XRControlCollection(Of XRControl)
 
         Public Sub New()
-            Controls = New XRControlCollection(Me)
+            Controls = New XRControlCollection(Of XRControl)(Me)
         End Sub
 
         Public Property Font As Font
@@ -170,28 +171,14 @@ Namespace DevExpress.XtraReports.UI
         Public Property Weight As Double = 1
     End Class
 
-    Public Class XRTableCellCollection
-        Inherits List(Of XRTableCell)
-        Private ReadOnly m_Owner As XRControl
-        Public Sub New(owner As XRControl)
-            m_Owner = owner
-        End Sub
-        Public Overloads Sub AddRange(cells As XRTableCell())
-            For Each c In cells
-                c.Parent = m_Owner
-            Next
-            MyBase.AddRange(cells)
-        End Sub
-    End Class
-
     ''' <summary>A table row: its cells share its width in proportion to their Weight.</summary>
     Public Class XRTableRow
         Inherits XRControl
         Public Property Weight As Double = 1
-        Public ReadOnly Property Cells As XRTableCellCollection
+        Public ReadOnly Property Cells As XRControlCollection(Of XRTableCell)
 
         Public Sub New()
-            Cells = New XRTableCellCollection(Me)
+            Cells = New XRControlCollection(Of XRTableCell)(Me)
         End Sub
 
         Friend Sub DrawRow(g As Graphics, r As RectangleF)
@@ -205,28 +192,14 @@ Namespace DevExpress.XtraReports.UI
         End Sub
     End Class
 
-    Public Class XRTableRowCollection
-        Inherits List(Of XRTableRow)
-        Private ReadOnly m_Owner As XRControl
-        Public Sub New(owner As XRControl)
-            m_Owner = owner
-        End Sub
-        Public Overloads Sub AddRange(rows As XRTableRow())
-            For Each r In rows
-                r.Parent = m_Owner
-            Next
-            MyBase.AddRange(rows)
-        End Sub
-    End Class
-
     ''' <summary>A table: its rows share its height in proportion to their Weight.</summary>
     Public Class XRTable
         Inherits XRControl
         Implements ISupportInitialize
-        Public ReadOnly Property Rows As XRTableRowCollection
+        Public ReadOnly Property Rows As XRControlCollection(Of XRTableRow)
 
         Public Sub New()
-            Rows = New XRTableRowCollection(Me)
+            Rows = New XRControlCollection(Of XRTableRow)(Me)
         End Sub
 
         Friend Overrides Sub Draw(g As Graphics, origin As PointF)
