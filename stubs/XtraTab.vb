@@ -111,7 +111,7 @@ Namespace DevExpress.XtraTab
         End Sub
 
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
-            For Each h In m_headers
+            For Each h In m_headers.ToArray()
                 If h.Value.Contains(e.Location) Then SelectedTabPageIndex = h.Key
             Next
             MyBase.OnMouseDown(e)
