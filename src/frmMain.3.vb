@@ -341,6 +341,7 @@ Partial Public Class frmMain
             'Disable Z normal if the fluid is a liquid
             If cboFluidMedium.Text = "Liquid" Then DisableTextBox(txtZnorm, Nothing, Nothing, False)
             cboFluidType.Enabled = True
+            cboFluidMedium.Enabled = True
 
             txtFluidNameVisible(False)
             lblFluidName.Visible = False
@@ -642,6 +643,7 @@ Partial Public Class frmMain
     Private Sub cboUnitsDP_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboUnitsDP.SelectedIndexChanged
         ' The graph is rebuilt so the 30 psi limit and the pressure axis title use the newly
         ' selected unit.
+        FormVariables.UnitsDP = cboUnitsDP.Text
         Call GridClick()
         Call UpdateGraphTabPage()
     End Sub

@@ -93,7 +93,7 @@ Partial Public Class frmMain
             Case FormVariables.UnitsPressure, FormVariables.UnitsVaporPressure
                 If Not DB.PressureParameters Is Nothing Then
                     For CounterPressureParam = 0 To DB.PressureParameters.GetUpperBound(0)
-                        If FormVariables.UnitsPressure = DB.PressureParameters(CounterPressureParam).Units Then
+                        If FormVariable = DB.PressureParameters(CounterPressureParam).Units Then
                             FileID = DB.PressureParameters(CounterPressureParam).FileID
                             Exit For
                         End If

@@ -366,9 +366,9 @@ Partial Public Class frmMain
                 Select Case FormVariables.FluidMedium
                     Case "Liquid"
                         writer.Write(txtViscosityNorm.Name & "=" & txtViscosityNorm.Text & ControlChars.CrLf)
-                        ' Vapor pressure is taken from txtMW and saved under "Vapor Pressure", one
+                        ' Vapor pressure is taken from txtZnorm and saved under "Vapor Pressure", one
                         ' of the two keys open accepts for it.
-                        writer.Write("Vapor Pressure" & "=" & txtMW.Text & ControlChars.CrLf)
+                        writer.Write("Vapor Pressure" & "=" & txtZnorm.Text & ControlChars.CrLf)
                         If rdoDensity.Checked Then
                             writer.Write(txtDensityNorm.Name & "=" & txtDensityNorm.Text & ControlChars.CrLf)
                         ElseIf rdoSG.Checked Then
@@ -538,7 +538,7 @@ Partial Public Class frmMain
                     Case "txtEmail"
                         txtEmail.Text = Parts(1)
                     Case "VaporPressure", "Vapor Pressure"
-                        txtMW.Text = FormatDecimalSeparator(Parts(1), DecimalSeparator)
+                        txtZnorm.Text = FormatDecimalSeparator(Parts(1), DecimalSeparator)
 
                 End Select
                 LineCount += 1

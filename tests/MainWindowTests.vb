@@ -109,6 +109,12 @@ Public Class MainWindowTests
         Run(Sub(f)
             Dim nav = Ctl(Of DevExpress.XtraNavBar.NavBarControl)(f, "navBarControl")
             Dim tabs = Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1")
+            ' A click on the second page's header, as the mouse delivers it once the headers are drawn.
+            tabs.Refresh()
+            Raise(tabs, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, TextRenderer.MeasureText(tabs.TabPages(0).Text, tabs.Font).Width + 30, 10, 0))
+            Raise(tabs, "OnClick", EventArgs.Empty)
+            Assert.Equal(1, tabs.SelectedTabPageIndex)
+            Assert.True(tabs.TabPages(1).Visible)
             nav.Items(3).Links(0).PerformClick()
             Assert.Equal(3, tabs.SelectedTabPageIndex)
             Assert.True(tabs.TabPages(4).PageVisible)
@@ -154,7 +160,60 @@ Public Class MainWindowTests
             Assert.True(Ctl(Of RadioButton)(f, "rdoDensity").Checked)
             Assert.False(Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "txtDensityNorm").Properties.ReadOnly)
             Assert.True(Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "txtSpgNorm").Properties.ReadOnly)
+
+            ' A new calculation after a custom fluid lets the user pick another medium.
+            Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "BarButtonItem1").PerformClick()
+            Assert.True(Ctl(Of ComboBox)(f, "cboFluidMedium").Enabled)
             End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a menu item whose handler shows a modal file dialog; a timer started before the click
+    ''' ticks while the dialog is open and answers it with the path, as the user types it.
+    ''' </summary>
+    Private Shared Sub ClickAnsweringFileDialog(item As DevExpress.XtraBars.BarButtonItem, path As String)
+        Dim answer As New Timer With {.Interval = 100}
+        Dim inside As Func(Of Control, IEnumerable(Of Control)) = Nothing
+        inside = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(k) inside(k).Concat({k}))
+        AddHandler answer.Tick, Sub()
+                                    Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.Modal)
+                                    If dialog Is Nothing Then Return
+                                    answer.Stop()
+                                    inside(dialog).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                    inside(dialog).OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                                End Sub
+        answer.Start()
+        item.PerformClick()
+        answer.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Save_as_and_open_restore_a_custom_liquid()
+        Dim path = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName() & ".bmi")
+        Run(Sub(f)
+            Ctl(Of ComboBox)(f, "cboFluidMedium").SelectedItem = "Liquid"
+            Ctl(Of ComboBox)(f, "cboFluidType").SelectedItem = "Other"
+            Ctl(Of RadioButton)(f, "rdoSG").Checked = True
+            For Each box In {"txtSpgNorm=0.9", "txtViscosityNorm=2", "txtZnorm=0.3", "txtFlowMin=500", "txtFlowMax=3000", "txtPressureNorm=3", "txtTemperatureNorm=25"}
+                Ctl(Of Control)(f, box.Split("="c)(0)).Text = box.Split("="c)(1)
+            Next
+            Ctl(Of ComboBox)(f, "cboUnitsPressure").SelectedItem = "bar"
+            Ctl(Of ComboBox)(f, "cboVaporPressure").SelectedItem = "psi"
+            Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
+            ClickAnsweringFileDialog(Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iSaveAs"), path)
+            ' File > New leaves the property boxes and units; the user changes them before opening.
+            Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iNew").PerformClick()
+            Ctl(Of Control)(f, "txtZnorm").Text = ""
+            Ctl(Of Control)(f, "txtSpgNorm").Text = ""
+            Ctl(Of ComboBox)(f, "cboVaporPressure").SelectedItem = "kPa"
+
+            ClickAnsweringFileDialog(Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iOpen"), path)
+            Assert.Equal("0.3", Ctl(Of Control)(f, "txtZnorm").Text)
+            Assert.Equal("psi", Ctl(Of ComboBox)(f, "cboVaporPressure").Text)
+            Assert.Equal("bar", Ctl(Of ComboBox)(f, "cboUnitsPressure").Text)
+            Assert.Equal("0.9", Ctl(Of Control)(f, "txtSpgNorm").Text)
+            End Sub)
+        System.IO.File.Delete(path)
     End Sub
 
     <Fact>

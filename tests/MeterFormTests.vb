@@ -69,6 +69,22 @@ Public Class MeterFormTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A new pressure-loss unit on the graph page redraws the curve in it: at the maximum flow the
+    ''' curve reads the Maximum label, which the next tick of the live recalculation shows.
+    ''' </summary>
+    <Fact>
+    Public Sub New_DP_unit_redraws_the_pressure_loss_curve_in_that_unit()
+        Using f = Ready()
+            Dim dp As ComboBox = Ctl(f, "cboUnitsDP")
+            dp.SelectedItem = If(dp.Text = "psi", "kPa", "psi")
+            GetType(Timer).GetMethod("OnTick", Flags).Invoke(Ctl(f, "Timer1"), New Object() {EventArgs.Empty})
+            Dim points As List(Of DevExpress.XtraCharts.SeriesPoint) = Ctl(f, "ChartControl1").Series(2).Points
+            Dim atMax = points.OrderBy(Function(p) Math.Abs(p.NumericalArgument - 800)).First()
+            Assert.InRange(atMax.Values(0) / CDbl(Ctl(f, "lblMaxDP").Text), 0.9, 1.1)
+        End Using
+    End Sub
+
     ''' <summary>A metric mass entry goes to the metric volume unit: 100 kg/h of water is 0.1 m3/h.</summary>
     <Fact>
     Public Sub Metric_mass_entry_converts_to_metric_volume()
