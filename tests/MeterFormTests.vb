@@ -14,6 +14,11 @@ Public Class MeterFormTests
         Return o.GetType().GetProperty(name, Flags).GetValue(o)
     End Function
 
+    ''' <summary>One tick of the live recalculation.</summary>
+    Private Shared Sub Tick(f As frmMain)
+        GetType(Timer).GetMethod("OnTick", Flags).Invoke(Ctl(f, "Timer1"), New Object() {EventArgs.Empty})
+    End Sub
+
     Private Shared Function Ready(Optional FlowUnit As String = "lb/h") As frmMain
         Results = New clsResults
         FormVariables = New clsFormVariables
@@ -27,12 +32,11 @@ Public Class MeterFormTests
         Ctl(f, "txtFlowMax").Text = "800"
         Ctl(f, "txtPressureNorm").Text = "50"
         Ctl(f, "txtTemperatureNorm").Text = "70"
-        Dim tick = Sub() GetType(Timer).GetMethod("OnTick", Flags).Invoke(Ctl(f, "Timer1"), New Object() {EventArgs.Empty})
-        tick()
+        Tick(f)
         Ctl(f, "btnNextFluid").PerformClick()
         Ctl(f, "btnNextMeterSelection").PerformClick()
         ' The live recalculation runs again after the graph (which leaves Results at its last curve point).
-        tick()
+        Tick(f)
         Ctl(f, "txtProjectName").Text = "Plant 7"
         Return f
     End Function
@@ -78,7 +82,7 @@ Public Class MeterFormTests
         Using f = Ready()
             Dim dp As ComboBox = Ctl(f, "cboUnitsDP")
             dp.SelectedItem = If(dp.Text = "psi", "kPa", "psi")
-            GetType(Timer).GetMethod("OnTick", Flags).Invoke(Ctl(f, "Timer1"), New Object() {EventArgs.Empty})
+            Tick(f)
             Dim points As List(Of DevExpress.XtraCharts.SeriesPoint) = Ctl(f, "ChartControl1").Series(2).Points
             Dim atMax = points.OrderBy(Function(p) Math.Abs(p.NumericalArgument - 800)).First()
             Assert.InRange(atMax.Values(0) / CDbl(Ctl(f, "lblMaxDP").Text), 0.9, 1.1)
