@@ -511,6 +511,8 @@ Partial Public Class frmMain
                         txtViscosityNorm.Text = FormatDecimalSeparator(Parts(1), DecimalSeparator)
                     Case "txtSpgNorm"
                         txtSpgNorm.Text = FormatDecimalSeparator(Parts(1), DecimalSeparator)
+                    Case "txtDensityNorm"
+                        txtDensityNorm.Text = FormatDecimalSeparator(Parts(1), DecimalSeparator)
 
                         ' Front Page
                     Case "txtProjectName"

@@ -212,8 +212,17 @@ Public Class MainWindowTests
             Assert.Equal("psi", Ctl(Of ComboBox)(f, "cboVaporPressure").Text)
             Assert.Equal("bar", Ctl(Of ComboBox)(f, "cboUnitsPressure").Text)
             Assert.Equal("0.9", Ctl(Of Control)(f, "txtSpgNorm").Text)
+            ' A custom liquid entered by density comes back by density.
+            Ctl(Of RadioButton)(f, "rdoDensity").Checked = True
+            Ctl(Of Control)(f, "txtDensityNorm").Text = "66.5"
+            ClickAnsweringFileDialog(Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iSaveAs"), path & ".bmi")
+            Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iNew").PerformClick()
+            Ctl(Of Control)(f, "txtDensityNorm").Text = ""
+            ClickAnsweringFileDialog(Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iOpen"), path & ".bmi")
+            Assert.Equal("66.5", Ctl(Of Control)(f, "txtDensityNorm").Text)
             End Sub)
         System.IO.File.Delete(path)
+        System.IO.File.Delete(path & ".bmi")
     End Sub
 
     <Fact>
