@@ -64,7 +64,7 @@ Public Class LE_Calc_C
 
             Results.DebugAddEqOrder("C_elbow PROPERTY")
 
-            If Results(m_Condition).C_Elbow = Nothing Then Calculate_C()
+            If Results(m_Condition).C_Elbow = Nothing Then Calculate_C() : Results(m_Condition).C_Elbow = m_C_elbow
             Return Results(m_Condition).C_Elbow
         End Get
     End Property
@@ -76,7 +76,7 @@ Public Class LE_Calc_C
 
             Results.DebugAddEqOrder("C_straightrun PROPERTY")
 
-            If Results(m_Condition).C_straightrun = Nothing Then Calculate_C()
+            If Results(m_Condition).C_straightrun = Nothing Then Calculate_C() : Results(m_Condition).C_straightrun = m_C_straightrun
             Return Results(m_Condition).C_straightrun
         End Get
     End Property
@@ -110,6 +110,8 @@ Public Class LE_Calc_C
     End Sub
 
     Private Sub Calculate_C_Iteration()
+        ' Km comes from Calculate_C, which a constructor that found the constants cached skipped.
+        If m_Km = 0 Then Calculate_C()
         Dim LE_Calc_Df_Pipe = New LE_Calc_Df_Pipe(m_Condition)
         Dim Df As Single = LE_Calc_Df_Pipe.Df
         Dim LE_Calc_DensityFactor As New LE_Calc_DensityFactor(m_Condition)

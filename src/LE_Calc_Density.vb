@@ -141,7 +141,7 @@ Public Class LE_Calc_Density
                 Case "DENSITY"
                     ' Z is computed, but the entered density is used as is. Only Min, Norm and Max
                     ' have entries, so for Base m_Density stays 0.
-                    Dim z As LE_Calc_Z = New LE_Calc_Z(m_Condition, LE_Calc_Z.CalcMethod.Peng_Robinson)
+                    Dim z As LE_Calc_Z = New LE_Calc_Z(m_Condition, modPublic.FormVariables.Z_CalcMethod)
                     Zgas = z.Z
                     Select Case m_Condition
                         Case modPublic.Condition.Min
@@ -206,7 +206,7 @@ Public Class LE_Calc_Density
             End Select
 
         Else
-            'PENG-ROBINSON compressibility is used for the gas density:
+            'The chosen compressibility method (PENG-ROBINSON by default) is used for the gas density:
             '             pg = p * Mgas / (R * T * zg) 
             '             where:
             '             pg = Gas density at flow conditions converted to pounds per cubic foot (lb/ft3). 
@@ -215,7 +215,7 @@ Public Class LE_Calc_Density
             ' Reading Mgas also counts against CallTotalLimit. Past the limit it returns 0 and the
             ' density becomes 0.
             Mgas = Mg_Gas.Mgas
-            Dim Z_Gas As New LE_Calc_Z(m_Condition, LE_Calc_Z.CalcMethod.Peng_Robinson) 'Calculate Z for service conditions using PENG-ROBINSON.
+            Dim Z_Gas As New LE_Calc_Z(m_Condition, modPublic.FormVariables.Z_CalcMethod) 'Calculate Z for service conditions by the chosen method.
             Zgas = Z_Gas.Z
 
             CalcGasPv()
@@ -458,6 +458,7 @@ Public Class LE_Calc_Density
             ' Pv = exp(A + B / T + C × ln T + D × T ^ E). With no matching row all coefficients
             ' are 0 and Pv comes out as exactly 1.
             Pv = CSng(Exp(Pv_A + Pv_B / Tf + Pv_C * Log(Tf, Math.E) + Pv_D * Tf ^ Pv_E))  'Base e always because 'exp'
+            m_Pv = Pv
 
             'For Debug Later 
             modPublic.Results.DebugListAdd("", m_Condition, "Pv-Gas", Pv)

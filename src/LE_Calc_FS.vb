@@ -134,10 +134,10 @@ Public Class LE_Calc_FS
         ' ****
         'This function follows FlowCalc_REF.pdf page: 54
 
-        Dim ZaPb As LE_Calc_Z = New LE_Calc_Z(Condition.Base, LE_Calc_Z.CalcMethod.Peng_Robinson)
-        ' Z is taken at base conditions and at the flowing condition, both by Peng-Robinson;
+        Dim ZaPb As LE_Calc_Z = New LE_Calc_Z(Condition.Base, FormVariables.Z_CalcMethod)
+        ' Z is taken at base conditions and at the flowing condition, both by the chosen method;
         ' Fz = Zb / sqrt(Zf).
-        Dim ZaPf As LE_Calc_Z = New LE_Calc_Z(m_Condition, LE_Calc_Z.CalcMethod.Peng_Robinson)
+        Dim ZaPf As LE_Calc_Z = New LE_Calc_Z(m_Condition, FormVariables.Z_CalcMethod)
 
         Dim ZaPbVal As Single = ZaPb.Z
         Dim ZaPfVal As Single = ZaPf.Z

@@ -226,7 +226,7 @@ Public Class LE_Calc_RD
                 Case Condition.Max : Z = FormVariables.CompressibilityMax
             End Select
         Else
-            Dim Z2 As New LE_Calc_Z(m_Condition, LE_Calc_Z.CalcMethod.Peng_Robinson) : Z = Z2.Z
+            Dim Z2 As New LE_Calc_Z(m_Condition, FormVariables.Z_CalcMethod) : Z = Z2.Z
         End If
 
         ' SG is always taken at Condition.Base, while Z, Pf and Tf follow the flowing condition.
@@ -243,7 +243,7 @@ Public Class LE_Calc_RD
             'Use the Z value from the CustomFluidData
             Z = FormVariables.CompressibilityBase
         Else
-            Dim Z2 As New LE_Calc_Z(Condition.Base, LE_Calc_Z.CalcMethod.Peng_Robinson) : Z = Z2.Z
+            Dim Z2 As New LE_Calc_Z(Condition.Base, FormVariables.Z_CalcMethod) : Z = Z2.Z
         End If
 
         Dim SG As New LE_Calc_SG(Condition.Base) : Dim SG1 As Single = SG.SG
@@ -262,7 +262,7 @@ Public Class LE_Calc_RD
                 Case Condition.Max : Z = FormVariables.CompressibilityMax
             End Select
         Else
-            Dim Z2 As New LE_Calc_Z(m_Condition, LE_Calc_Z.CalcMethod.Peng_Robinson) : Z = Z2.Z
+            Dim Z2 As New LE_Calc_Z(m_Condition, FormVariables.Z_CalcMethod) : Z = Z2.Z
         End If
 
         Dim MW As Single = FormVariables.MW
@@ -278,7 +278,7 @@ Public Class LE_Calc_RD
         If FormVariables.CustomFluidProperties Then 'Use the Z values from the CustomFluidData
             Z = FormVariables.CompressibilityBase
         Else
-            Dim Z2 As New LE_Calc_Z(Condition.Base, LE_Calc_Z.CalcMethod.Peng_Robinson) : Z = Z2.Z
+            Dim Z2 As New LE_Calc_Z(Condition.Base, FormVariables.Z_CalcMethod) : Z = Z2.Z
         End If
         Dim MW As Single = FormVariables.MW
 

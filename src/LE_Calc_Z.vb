@@ -28,7 +28,7 @@ Public Class LE_Calc_Z
 
         ' define object condition  
         m_Condition = FlowingCondition
-        m_Z_CalcMethod = FormVariables.Z_CalcMethod
+        m_Z_CalcMethod = CalcType
 
         If m_Condition = Condition.None Then
 
@@ -278,7 +278,7 @@ Public Class LE_Calc_Z
                 Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
 
                 ' define alpha token
-                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 0.5
+                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 2
 
                 ' redefine tokens
 
@@ -309,7 +309,7 @@ Public Class LE_Calc_Z
                 Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
 
                 ' define alpha token
-                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 0.5
+                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 2
 
                 ' Define AB tokens for zeta   
                 uptokenC = 0.3284438

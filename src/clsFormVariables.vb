@@ -58,7 +58,7 @@ Public Class clsFormVariables
     Public CompressibilityNorm As Single
     Public CompressibilityMax As Single
     Public CompressibilityBase As Single
-    Public Z_CalcMethod As Integer 'Holds the calculation method used for compressibility; 1 = components; 2=entered
+    Public Z_CalcMethod As Integer 'Holds the calculation method used for compressibility (LE_Calc_Z.CalcMethod; 0 = Peng-Robinson)
     Public SpecificHeatRatio As Single
     Public SpecificHeatRatioEdit As Boolean 'Holds whether the specific heat ratio can be stored into the database; for now we will let the database always be edited to get the most complete specific heat ratio database
     Public StandardFlowUnits As Boolean
@@ -128,7 +128,7 @@ Public Class clsFormVariables
             If Not Me Is Nothing Then
                 ' Only the fields checked below count as a change. Density, viscosity, DP,
                 ' compressibility and vapor pressure values, specific heat ratio, MW, Beta,
-                ' PrimaryMaterial, UnitsVaporPressure and the Coriolis fields can all differ and
+                ' UnitsVaporPressure and the Coriolis fields can all differ and
                 ' the result stays True. Any new input that should trigger a recalculation needs
                 ' its own line here.
                 With LastFormVariables
@@ -152,6 +152,7 @@ Public Class clsFormVariables
                     If Not PipeNominalSize = .PipeNominalSize Then CompareWith = False
                     If Not PipeSchedule = .PipeSchedule Then CompareWith = False
                     If Not PipeMaterial = .PipeMaterial Then CompareWith = False
+                    If Not PrimaryMaterial = .PrimaryMaterial Then CompareWith = False
                     If Not UnitsFlow = .UnitsFlow Then CompareWith = False
                     If Not UnitsPressure = .UnitsPressure Then CompareWith = False
                     If Not UnitsTemperature = .UnitsTemperature Then CompareWith = False

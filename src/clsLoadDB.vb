@@ -390,6 +390,7 @@ Public Class clsLoadDB
             End If
         Catch
             Dim errDescript As String = Err.Description
+            If sr IsNot Nothing Then sr.Close()
             MsgBox("Error Loading Database File:  " & errDescript)
         End Try
         ' This restores the caller's culture. It sits after the Try block, so it also runs when

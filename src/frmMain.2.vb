@@ -342,6 +342,7 @@ Partial Public Class frmMain
                 If Not ValidNavBarResults Then
                     MsgBox("Please view Graph Results before viewing this page.", vbExclamation)
                     UpdateNavBar(1, 2)
+                    UpdateGraphTabPage()
                     Exit Sub
                 End If
                 navBarPageIndex = 3
@@ -441,10 +442,10 @@ Partial Public Class frmMain
             'otherwise it'll come from the user input.
             If DB.IO(IOrowIndex).Z = 11 Then
 
-                Dim LeCalc_Z_Min As New LE_Calc_Z(modPublic.Condition.Min, LE_Calc_Z.CalcMethod.Peng_Robinson)
-                Dim LeCalc_Z_Norm As New LE_Calc_Z(modPublic.Condition.Norm, LE_Calc_Z.CalcMethod.Peng_Robinson)
-                Dim LeCalc_Z_Max As New LE_Calc_Z(modPublic.Condition.Max, LE_Calc_Z.CalcMethod.Peng_Robinson)
-                Dim LeCalc_Z_Base As New LE_Calc_Z(modPublic.Condition.Base, LE_Calc_Z.CalcMethod.Peng_Robinson)
+                Dim LeCalc_Z_Min As New LE_Calc_Z(modPublic.Condition.Min, FormVariables.Z_CalcMethod)
+                Dim LeCalc_Z_Norm As New LE_Calc_Z(modPublic.Condition.Norm, FormVariables.Z_CalcMethod)
+                Dim LeCalc_Z_Max As New LE_Calc_Z(modPublic.Condition.Max, FormVariables.Z_CalcMethod)
+                Dim LeCalc_Z_Base As New LE_Calc_Z(modPublic.Condition.Base, FormVariables.Z_CalcMethod)
 
             Else
 

@@ -159,7 +159,7 @@ Partial Public Class frmMain
                     If LastSeries1XValue < 0.5 Then
                         CutOffFlow = MaxGraphFlow
                     Else
-                        If firstSeries1XValue > 0.5 Then CurrentFlowStrip = MaxRange
+                        If firstSeries1XValue > 0.5 Then CutOffFlow = MaxRange
                     End If
                 End If
             End If
@@ -249,7 +249,7 @@ Partial Public Class frmMain
 
         With ChartControl1
             .DataSource = GraphPointsArray
-            .CreateGraphics()
+            .CreateGraphics().Dispose()
         End With
     End Sub
 
@@ -348,10 +348,11 @@ Partial Public Class frmMain
             txtFluidName.Text = ""
 
             ' Mark visible true if before we had a brand 
-            For i = 0 To DB.LiquidProperties.GetUpperBound(0)
-                If cboFluidType.Text = DB.LiquidProperties(i).Name1 Then
-                    If Not DB.LiquidProperties(i).Name2 = "" And DB.LiquidProperties(i).Active Then
-                        lblFluidName.Text = DB.LiquidProperties(i).Title
+            Dim Props() As clsLiquidProperty = If(cboFluidMedium.Text = "Gas", DB.GasProperties, DB.LiquidProperties)
+            For i = 0 To Props.GetUpperBound(0)
+                If cboFluidType.Text = Props(i).Name1 Then
+                    If Not Props(i).Name2 = "" And Props(i).Active Then
+                        lblFluidName.Text = Props(i).Title
                         lblFluidName.Visible = True
                         cboFluidNameVisible(True)
                         Exit For
@@ -495,7 +496,7 @@ Partial Public Class frmMain
                     For LoopID = 0 To DB.FlowParameters.GetUpperBound(0)
                         If DB.FlowParameters(LoopID).Volume = False Then
                             cboUnitsFlow.Items.Add(DB.FlowParameters(LoopID).Units)
-                            If DB.FlowParameters(LoopID).FileID = 2 Then G = LoopID
+                            If DB.FlowParameters(LoopID).FileID = 2 Then G = cboUnitsFlow.Items.Count - 1
                         End If
                     Next LoopID
                     cboUnitsFlow.SelectedIndex = G

@@ -30,6 +30,7 @@ Partial Public Class frmMain
             lblBase.Visible = True
             lblBasePressure.Visible = True
             lblBaseTemperature.Visible = True
+            btnEditBase.Visible = True
         End If
 
         If cboFluidMedium.Text = "Gas" Then

@@ -428,7 +428,7 @@ Partial Public Class frmMain
         myFileDialog.RestoreDirectory = True
 
         If myFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            My.Settings.OpenFilePath = myFileDialog.FileName 'Save file path
+            My.Settings.OpenFilePath = Path.GetDirectoryName(myFileDialog.FileName) 'Save file path
             strpath = myFileDialog.FileName  'Get filedialog filepath
             ' Fields are cleared first, so any key missing from the file leaves its field cleared.
             ClearAll()
@@ -442,6 +442,7 @@ Partial Public Class frmMain
 
             'Request text from the specific path.
             myStreamReader = New StreamReader(strpath)
+            Using myStreamReader
             Do Until myStreamReader.EndOfStream  'Read until the end of file.
                 myString = myStreamReader.ReadLine 'Read 1 line from file
                 ' Only Parts(1) is used, so any text after a second "=" is dropped. A matched key
@@ -516,7 +517,7 @@ Partial Public Class frmMain
 
                         ' Front Page
                     Case "txtProjectName"
-                        txtProjectName.Text = FormatDecimalSeparator(Parts(1), DecimalSeparator)
+                        txtProjectName.Text = Parts(1)
                     Case "txtTagNumber"
                         txtTagNumber.Text = Parts(1)
                     Case "txtDate"
@@ -545,7 +546,7 @@ Partial Public Class frmMain
                 End Select
                 LineCount += 1
             Loop
-            myStreamReader.Close()
+            End Using
             UpdateNavBar(0, 0)
         End If
     End Sub

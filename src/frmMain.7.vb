@@ -84,6 +84,7 @@ Partial Public Class frmMain
                 MsgBox("Please view Graph Results before viewing this page.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
                 ' Group 1 is where UpdateNavBar sets ValidNavBarResults to True.
                 UpdateNavBar(1, 2)
+                UpdateGraphTabPage()
                 Exit Sub
             End If
 
@@ -491,6 +492,7 @@ Partial Public Class frmMain
             .UnitsViscosity = cboUnitsViscosity.Text
             .UnitsDP = cboUnitsDP.Text
             .UnitsVelocity = cboUnitsVelocity.Text
+            .Z_CalcMethod = cboZmethod.SelectedIndex
 
 
             .BaseTemperature = ConvertSingle(txtTemperatureBase)

@@ -467,7 +467,7 @@ Public Module modPublic
         Dim LeftDigits As String
 
         Value = Number
-        InputString = CStr(Value)
+        InputString = CStr(Math.Abs(Value))
         ' Digits is held to 1 through 11.
         If Digits < 1 Then Digits = 1
         If Digits > 11 Then Digits = 11
@@ -477,7 +477,7 @@ Public Module modPublic
         If Position = 0 Then Position = InStr(InputString, ",")
         If InStr(InputString, "E") > 0 Then 'Scientific Notation
             FormattedNumber = Format(Number, "scientific")
-        ElseIf Value < 1 Then
+        ElseIf Math.Abs(Value) < 1 Then
             For ZeroPosition = 1 To InputString.Length
                 LeftDigits = Mid(InputString, ZeroPosition, 1)
                 If LeftDigits <> "0" And LeftDigits <> "." And LeftDigits <> "," Then Exit For

@@ -198,6 +198,13 @@ Public Class CalcTests
     End Sub
 
     <Fact>
+    Public Sub SignificantFiguresKeepTheSign()
+        Assert.Equal(CStr(12.3D), FormatSigFig(CStr(12.34D), 3))
+        Assert.Equal(CStr(-12.3D), FormatSigFig(CStr(-12.34D), 3))
+        Assert.Equal(CStr(-0.0123D), FormatSigFig(CStr(-0.01234D), 3))
+    End Sub
+
+    <Fact>
     Public Sub NoFlowNoLoss()
         Form("Liquid", "Water", "gal/min", 0, 0, 50, 68)
         Assert.Equal(0, GridHw("CM-100"))

@@ -88,6 +88,65 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Gas_page_computes_Z_by_the_chosen_method_with_base_conditions_editable()
+        Run(Sub(f)
+            Dim tick = Sub() Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
+            Ctl(Of ComboBox)(f, "cboFluidMedium").SelectedItem = "Liquid"
+            tick()
+            Ctl(Of ComboBox)(f, "cboFluidMedium").SelectedItem = "Gas"
+            Ctl(Of ComboBox)(f, "cboFluidType").SelectedItem = "Methane"
+            Ctl(Of ComboBox)(f, "cboUnitsFlow").SelectedItem = "lb/h"
+            For Each box In {"txtFlowMin=100", "txtFlowMax=1000", "txtPressureNorm=2000", "txtTemperatureNorm=60"}
+                Ctl(Of Control)(f, box.Split("="c)(0)).Text = box.Split("="c)(1)
+            Next
+            tick()
+            ' A mass unit has no Standard/Normal choice; the gas's base conditions still drop down.
+            Assert.True(Ctl(Of Control)(f, "btnEditBase").Visible)
+
+            ' Methane at Tr 1.52, Pr 3.0 (generalized chart: Z about 0.83): Peng-Robinson 0.778 by default.
+            Dim z = Ctl(Of Control)(f, "txtZnorm")
+            Dim pr = CDbl(z.Text)
+            Ctl(Of CheckBox)(f, "chkUseDefaultZmethod").Checked = False
+            Dim method = Ctl(Of ComboBox)(f, "cboZmethod")
+            method.SelectedItem = "Soave_Redlich_Kwong"
+            tick()
+            Dim srk = CDbl(z.Text)
+            Assert.True(srk > pr + 0.02, srk & " against " & pr)
+            For Each other In {"Patel_Teja", "Esmaeilzadeh_Roshanfekr"}
+                method.SelectedItem = other
+                tick()
+                Assert.InRange(CDbl(z.Text), srk - 0.02, srk + 0.01)
+            Next
+            End Sub)
+    End Sub
+
+    ''' <summary>Runs a click whose handler shows a message box; a timer answers it with OK, as the user does.</summary>
+    Private Shared Sub ClickAnsweringMessageBox(click As Action)
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.Modal)
+                                    If box Is Nothing Then Return
+                                    answer.Stop()
+                                    box.Controls.OfType(Of Button).First().PerformClick()
+                                End Sub
+        answer.Start()
+        click()
+        answer.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Report_link_before_the_graph_sends_the_user_to_a_drawn_graph()
+        Run(Sub(f)
+            EnterWater(f)
+            Ctl(Of Button)(f, "btnNextFluid").PerformClick()
+            Dim nav = Ctl(Of DevExpress.XtraNavBar.NavBarControl)(f, "navBarControl")
+            ClickAnsweringMessageBox(Sub() nav.Items(5).Links(0).PerformClick())
+            Assert.Equal(2, Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1").SelectedTabPageIndex)
+            Assert.NotEmpty(Ctl(Of DevExpress.XtraCharts.ChartControl)(f, "ChartControl1").Series(0).Points)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Numeric_boxes_take_digits_one_separator_and_escape_restores()
         Run(Sub(f)
             Dim box = Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "txtFlowMin")
@@ -194,7 +253,7 @@ Public Class MainWindowTests
             Ctl(Of ComboBox)(f, "cboFluidMedium").SelectedItem = "Liquid"
             Ctl(Of ComboBox)(f, "cboFluidType").SelectedItem = "Other"
             Ctl(Of RadioButton)(f, "rdoSG").Checked = True
-            For Each box In {"txtSpgNorm=0.9", "txtViscosityNorm=2", "txtZnorm=0.3", "txtFlowMin=500", "txtFlowMax=3000", "txtPressureNorm=3", "txtTemperatureNorm=25"}
+            For Each box In {"txtSpgNorm=0.9", "txtViscosityNorm=2", "txtZnorm=0.3", "txtFlowMin=500", "txtFlowMax=3000", "txtPressureNorm=3", "txtTemperatureNorm=25", "txtProjectName=Plant 7, Unit 2.5"}
                 Ctl(Of Control)(f, box.Split("="c)(0)).Text = box.Split("="c)(1)
             Next
             Ctl(Of ComboBox)(f, "cboUnitsPressure").SelectedItem = "bar"
@@ -212,6 +271,7 @@ Public Class MainWindowTests
             Assert.Equal("psi", Ctl(Of ComboBox)(f, "cboVaporPressure").Text)
             Assert.Equal("bar", Ctl(Of ComboBox)(f, "cboUnitsPressure").Text)
             Assert.Equal("0.9", Ctl(Of Control)(f, "txtSpgNorm").Text)
+            Assert.Equal("Plant 7, Unit 2.5", Ctl(Of Control)(f, "txtProjectName").Text)
             ' A custom liquid entered by density comes back by density.
             Ctl(Of RadioButton)(f, "rdoDensity").Checked = True
             Ctl(Of Control)(f, "txtDensityNorm").Text = "66.5"
