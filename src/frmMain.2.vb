@@ -337,6 +337,7 @@ Partial Public Class frmMain
                 If Not ValidSensorSelection() Then
                     MsgBox("Please select a Sensor before viewing this page.", vbExclamation)
                     UpdateNavBar(0, 1)
+                    LoadMeterSelectionGrid()
                     Exit Sub
                 End If
                 If Not ValidNavBarResults Then

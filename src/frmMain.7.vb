@@ -77,6 +77,7 @@ Partial Public Class frmMain
             If Not ValidSensorSelection() Then
                 MsgBox("Please select a Sensor before viewing this page.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
                 UpdateNavBar(0, 1)
+                LoadMeterSelectionGrid()
                 Exit Sub
             End If
 

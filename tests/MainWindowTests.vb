@@ -31,6 +31,9 @@ Public Class MainWindowTests
         Try
             job(f)
         Finally
+            ' The live recalculation's timer belongs to the window's components, which closing leaves
+            ' running; the program ends there, the next test does not, so the timer stops here.
+            Ctl(Of Timer)(f, "Timer1").Stop()
             f.Close()
         End Try
     End Sub
@@ -135,11 +138,13 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub Report_link_before_the_graph_sends_the_user_to_a_drawn_graph()
+    Public Sub Skipped_steps_send_the_user_to_a_filled_grid_then_a_drawn_graph()
         Run(Sub(f)
             EnterWater(f)
-            Ctl(Of Button)(f, "btnNextFluid").PerformClick()
             Dim nav = Ctl(Of DevExpress.XtraNavBar.NavBarControl)(f, "navBarControl")
+            ClickAnsweringMessageBox(Sub() nav.Items(2).Links(0).PerformClick())
+            Assert.Equal(1, Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1").SelectedTabPageIndex)
+            Assert.Equal(DB.CoriolisProperties.Length, Ctl(Of DevExpress.XtraGrid.Views.Grid.GridView)(f, "GridView1").DataRowCount)
             ClickAnsweringMessageBox(Sub() nav.Items(5).Links(0).PerformClick())
             Assert.Equal(2, Ctl(Of DevExpress.XtraTab.XtraTabControl)(f, "xTabControl1").SelectedTabPageIndex)
             Assert.NotEmpty(Ctl(Of DevExpress.XtraCharts.ChartControl)(f, "ChartControl1").Series(0).Points)
