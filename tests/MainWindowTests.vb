@@ -123,18 +123,26 @@ Public Class MainWindowTests
             End Sub)
     End Sub
 
-    ''' <summary>Runs a click whose handler shows a message box; a timer answers it with OK, as the user does.</summary>
-    Private Shared Sub ClickAnsweringMessageBox(click As Action)
-        Dim answer As New Timer With {.Interval = 100}
-        AddHandler answer.Tick, Sub()
-                                    Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.Modal)
-                                    If box Is Nothing Then Return
-                                    answer.Stop()
-                                    box.Controls.OfType(Of Button).First().PerformClick()
-                                End Sub
-        answer.Start()
+    ''' <summary>
+    ''' Runs a click whose handler shows a modal window (message box or file dialog); a timer started
+    ''' before the click ticks while the window is open and answers it, as the user does.
+    ''' </summary>
+    Private Shared Sub ClickAnswering(click As Action, answer As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.Modal)
+                                   If dialog Is Nothing Then Return
+                                   timer.Stop()
+                                   answer(dialog)
+                               End Sub
+        timer.Start()
         click()
-        answer.Dispose()
+        timer.Dispose()
+    End Sub
+
+    ''' <summary>Runs a click whose handler shows a message box and answers it with OK.</summary>
+    Private Shared Sub ClickAnsweringMessageBox(click As Action)
+        ClickAnswering(click, Sub(box) box.Controls.OfType(Of Button).First().PerformClick())
     End Sub
 
     <Fact>
@@ -231,24 +239,15 @@ Public Class MainWindowTests
             End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Clicks a menu item whose handler shows a modal file dialog; a timer started before the click
-    ''' ticks while the dialog is open and answers it with the path, as the user types it.
-    ''' </summary>
+    ''' <summary>Clicks a menu item whose handler shows a file dialog and answers it with the path, as the user types it.</summary>
     Private Shared Sub ClickAnsweringFileDialog(item As DevExpress.XtraBars.BarButtonItem, path As String)
-        Dim answer As New Timer With {.Interval = 100}
         Dim inside As Func(Of Control, IEnumerable(Of Control)) = Nothing
         inside = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(k) inside(k).Concat({k}))
-        AddHandler answer.Tick, Sub()
-                                    Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.Modal)
-                                    If dialog Is Nothing Then Return
-                                    answer.Stop()
-                                    inside(dialog).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                    inside(dialog).OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
-                                End Sub
-        answer.Start()
-        item.PerformClick()
-        answer.Dispose()
+        ClickAnswering(AddressOf item.PerformClick,
+                       Sub(dialog)
+                           inside(dialog).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                           inside(dialog).OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                       End Sub)
     End Sub
 
     <Fact>
