@@ -2,8 +2,8 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' The main window's jobs driven through frmMain as the program joins it (run under Xvfb). Only
-''' paths that open no message box are driven.
+''' The main window's jobs driven through frmMain as the program joins it (run under Xvfb). A
+''' message box or file dialog that a path opens is answered as the user does (ClickAnswering).
 ''' </summary>
 <Collection("Program state")>
 Public Class MainWindowTests
@@ -16,6 +16,11 @@ Public Class MainWindowTests
     ''' <summary>Calls a non-public method, e.g. a control's OnKeyPress, as the control would.</summary>
     Private Shared Sub Raise(target As Object, method As String, ParamArray args() As Object)
         target.GetType().GetMethod(method, Flags, Nothing, args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(target, args)
+    End Sub
+
+    ''' <summary>One tick of the live recalculation.</summary>
+    Private Shared Sub Tick(f As frmMain)
+        Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
     End Sub
 
     ''' <summary>
@@ -46,7 +51,7 @@ Public Class MainWindowTests
         Ctl(Of Control)(f, "txtFlowMax").Text = "2000"
         Ctl(Of Control)(f, "txtPressureNorm").Text = "50"
         Ctl(Of Control)(f, "txtTemperatureNorm").Text = "70"
-        Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
+        Tick(f)
     End Sub
 
     <Fact>
@@ -93,16 +98,15 @@ Public Class MainWindowTests
     <Fact>
     Public Sub Gas_page_computes_Z_by_the_chosen_method_with_base_conditions_editable()
         Run(Sub(f)
-            Dim tick = Sub() Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
             Ctl(Of ComboBox)(f, "cboFluidMedium").SelectedItem = "Liquid"
-            tick()
+            Tick(f)
             Ctl(Of ComboBox)(f, "cboFluidMedium").SelectedItem = "Gas"
             Ctl(Of ComboBox)(f, "cboFluidType").SelectedItem = "Methane"
             Ctl(Of ComboBox)(f, "cboUnitsFlow").SelectedItem = "lb/h"
             For Each box In {"txtFlowMin=100", "txtFlowMax=1000", "txtPressureNorm=2000", "txtTemperatureNorm=60"}
                 Ctl(Of Control)(f, box.Split("="c)(0)).Text = box.Split("="c)(1)
             Next
-            tick()
+            Tick(f)
             ' A mass unit has no Standard/Normal choice; the gas's base conditions still drop down.
             Assert.True(Ctl(Of Control)(f, "btnEditBase").Visible)
 
@@ -112,12 +116,12 @@ Public Class MainWindowTests
             Ctl(Of CheckBox)(f, "chkUseDefaultZmethod").Checked = False
             Dim method = Ctl(Of ComboBox)(f, "cboZmethod")
             method.SelectedItem = "Soave_Redlich_Kwong"
-            tick()
+            Tick(f)
             Dim srk = CDbl(z.Text)
             Assert.True(srk > pr + 0.02, srk & " against " & pr)
             For Each other In {"Patel_Teja", "Esmaeilzadeh_Roshanfekr"}
                 method.SelectedItem = other
-                tick()
+                Tick(f)
                 Assert.InRange(CDbl(z.Text), srk - 0.02, srk + 0.01)
             Next
             End Sub)
@@ -228,7 +232,7 @@ Public Class MainWindowTests
 
             ' Edit fluid properties makes a custom fluid: density is entered, SG is filled in.
             Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iEditFluidProperties").PerformClick()
-            Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
+            Tick(f)
             Assert.True(Ctl(Of RadioButton)(f, "rdoDensity").Checked)
             Assert.False(Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "txtDensityNorm").Properties.ReadOnly)
             Assert.True(Ctl(Of DevExpress.XtraEditors.TextEdit)(f, "txtSpgNorm").Properties.ReadOnly)
@@ -262,7 +266,7 @@ Public Class MainWindowTests
             Next
             Ctl(Of ComboBox)(f, "cboUnitsPressure").SelectedItem = "bar"
             Ctl(Of ComboBox)(f, "cboVaporPressure").SelectedItem = "psi"
-            Raise(Ctl(Of Timer)(f, "Timer1"), "OnTick", EventArgs.Empty)
+            Tick(f)
             ClickAnsweringFileDialog(Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iSaveAs"), path)
             ' File > New leaves the property boxes and units; the user changes them before opening.
             Ctl(Of DevExpress.XtraBars.BarButtonItem)(f, "iNew").PerformClick()
