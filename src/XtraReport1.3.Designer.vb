@@ -1,4 +1,0 @@
-Partial Class XtraReport1
-    Inherits DevExpress.XtraReports.UI.XtraReport
-
-End Class
