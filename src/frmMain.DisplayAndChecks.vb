@@ -329,24 +329,24 @@ Partial Public Class frmMain
                 rdoDensity.Checked = True
             End If
 
-            ' Input type codes are 3 for density, 4 for SG of gas or steam, 5 for SG of liquid and
-            ' 7 for molecular weight. With no radio checked, density is forced.
+            ' The SG of a gas or steam is the SGs input, of a liquid the SGf input. With no radio
+            ' checked, density is forced.
             If rdoDensity.Checked Then
-                InputType = 3
+                InputType = IO.DensityInput
             ElseIf rdoSG.Checked Then
 
                 Select Case Medium
                     Case True
-                        InputType = 4
+                        InputType = IO.SGsInput
                     Case False
-                        InputType = 5
+                        InputType = IO.SGfInput
                 End Select
 
             ElseIf rdoMW.Checked Then
-                InputType = 7
+                InputType = IO.MWInput
             Else
                 rdoDensity.Checked = True
-                InputType = 3
+                InputType = IO.DensityInput
             End If
 
         Else
@@ -417,9 +417,9 @@ Partial Public Class frmMain
 
         End If
 
-        ' Only fields whose DB.IO column holds 11 are overwritten here. Other fields keep what the
+        ' Only fields whose DB.IO column holds IO.Calculated are overwritten here. Other fields keep what the
         ' user typed.
-        If DB.IO(IOrowIndex).FlowRate = 11 Then
+        If DB.IO(IOrowIndex).FlowRate = IO.Calculated Then
 
             If RequiredInputsForSubCalcs(Condition.Min) = True Then
                 txtFlowMin.Text = Format(Results(Condition.Min).FlowRate, "0.####")
@@ -438,7 +438,7 @@ Partial Public Class frmMain
 
         End If
 
-        If DB.IO(IOrowIndex).Viscosity = 11 Then
+        If DB.IO(IOrowIndex).Viscosity = IO.Calculated Then
 
             If RequiredInputsForSubCalcs(Condition.Norm) = True Then
                 txtViscosityNorm.Text = FormatSigFig(Results(Condition.Norm).Viscosity.ToString, 4)
@@ -448,7 +448,7 @@ Partial Public Class frmMain
 
         End If
 
-        If DB.IO(IOrowIndex).Density = 11 Then
+        If DB.IO(IOrowIndex).Density = IO.Calculated Then
 
             If RequiredInputsForSubCalcs(Condition.Norm) = True Then
                 txtDensityNorm.Text = FormatSigFig(Results(Condition.Norm).Density.ToString, 4)
@@ -458,7 +458,7 @@ Partial Public Class frmMain
 
         End If
 
-        If DB.IO(IOrowIndex).SGf = 11 Then
+        If DB.IO(IOrowIndex).SGf = IO.Calculated Then
 
             If RequiredInputsForSubCalcs(Condition.Norm) = True Then
                 txtSpgNorm.Text = FormatSigFig(Results(Condition.Norm).SG.ToString, 3)
@@ -468,7 +468,7 @@ Partial Public Class frmMain
 
         End If
 
-        If DB.IO(IOrowIndex).SGs = 11 Or DB.IO(IOrowIndex).SGb = 11 Then
+        If DB.IO(IOrowIndex).SGs = IO.Calculated Or DB.IO(IOrowIndex).SGb = IO.Calculated Then
 
             If RequiredInputsForSubCalcs(Condition.Base) = True Then
                 txtSpgBase.Text = FormatSigFig(Results(Condition.Base).SG.ToString, 3)
@@ -487,7 +487,7 @@ Partial Public Class frmMain
 
         Else
 
-            If DB.IO(IOrowIndex).Z = 11 Then
+            If DB.IO(IOrowIndex).Z = IO.Calculated Then
 
                 If RequiredInputsForSubCalcs(Condition.Norm) = True Then
                     txtZnorm.Text = Format(Results(Condition.Norm).Z, "0.0000")
@@ -506,7 +506,7 @@ Partial Public Class frmMain
         End If
 
         ' The value is shown once any one of min, norm or max is complete.
-        If DB.IO(IOrowIndex).MW = 11 Then
+        If DB.IO(IOrowIndex).MW = IO.Calculated Then
 
             If RequiredInputsForSubCalcs(Condition.Min) = True Or _
                     RequiredInputsForSubCalcs(Condition.Norm) = True Or _
@@ -519,7 +519,7 @@ Partial Public Class frmMain
 
         End If
 
-        If DB.IO(IOrowIndex).k = 11 Then
+        If DB.IO(IOrowIndex).k = IO.Calculated Then
 
             If RequiredInputsForSubCalcs(Condition.Min) = True Or _
                 RequiredInputsForSubCalcs(Condition.Norm) = True Or _

@@ -410,11 +410,10 @@ Partial Public Class frmMain
         On Error Resume Next
         ' Results are cleared each run so values from the previous tick do not carry over.
         modPublic.Results.Clear()
-        ' The LE_Calc objects below are never referenced after construction. An IO value of 11
-        ' means the quantity is calculated, as noted for Z further down.
-        If DB.IO(IOrowIndex).DPnorm = 11 Then Dim LeCalc_hwNorm As New LE_Calc_hw(modPublic.Condition.Norm)
-        If DB.IO(IOrowIndex).DPmin = 11 Then Dim LeCalc_hwMin As New LE_Calc_hw(modPublic.Condition.Min)
-        If DB.IO(IOrowIndex).DPmax = 11 Then Dim LeCalc_hwMax As New LE_Calc_hw(modPublic.Condition.Max)
+        ' The LE_Calc objects below are never referenced after construction.
+        If DB.IO(IOrowIndex).DPnorm = IO.Calculated Then Dim LeCalc_hwNorm As New LE_Calc_hw(modPublic.Condition.Norm)
+        If DB.IO(IOrowIndex).DPmin = IO.Calculated Then Dim LeCalc_hwMin As New LE_Calc_hw(modPublic.Condition.Min)
+        If DB.IO(IOrowIndex).DPmax = IO.Calculated Then Dim LeCalc_hwMax As New LE_Calc_hw(modPublic.Condition.Max)
         Dim LeCalc_UnormSens As New LE_Calc_u(modPublic.Condition.Norm)
         Dim LeCalc_UminSens As New LE_Calc_u(modPublic.Condition.Min)
         Dim LeCalc_UmaxSens As New LE_Calc_u(modPublic.Condition.Max)
@@ -424,12 +423,12 @@ Partial Public Class frmMain
         Dim LeCalc_VnormSens As New LE_Calc_Vf(modPublic.Condition.Norm)
         Dim LeCalc_VminSens As New LE_Calc_Vf(modPublic.Condition.Min)
         Dim LeCalc_VmaxSens As New LE_Calc_Vf(modPublic.Condition.Max)
-        If DB.IO(IOrowIndex).Density = 11 Then
+        If DB.IO(IOrowIndex).Density = IO.Calculated Then
             Dim LeCalc_RhoNorm As New LE_Calc_Density(modPublic.Condition.Norm)
             Dim LeCalc_RhoMin As New LE_Calc_Density(modPublic.Condition.Min)
             Dim LeCalc_RhoMax As New LE_Calc_Density(modPublic.Condition.Max)
         End If
-        If DB.IO(IOrowIndex).SGf = 11 Then
+        If DB.IO(IOrowIndex).SGf = IO.Calculated Then
             Dim LeCalc_SGnorm As New LE_Calc_SG(modPublic.Condition.Norm)
             Dim LeCalc_SGmin As New LE_Calc_SG(modPublic.Condition.Min)
             Dim LeCalc_SGmax As New LE_Calc_SG(modPublic.Condition.Max)
@@ -439,9 +438,9 @@ Partial Public Class frmMain
         If cboFluidMedium.Text = "Liquid" Then
         Else
 
-            'test to see if the IO value is 11, if it is Z is calculated.
+            'test to see if the IO value is Calculated, if it is Z is calculated.
             'otherwise it'll come from the user input.
-            If DB.IO(IOrowIndex).Z = 11 Then
+            If DB.IO(IOrowIndex).Z = IO.Calculated Then
 
                 Dim LeCalc_Z_Min As New LE_Calc_Z(modPublic.Condition.Min, FormVariables.Z_CalcMethod)
                 Dim LeCalc_Z_Norm As New LE_Calc_Z(modPublic.Condition.Norm, FormVariables.Z_CalcMethod)
@@ -458,8 +457,8 @@ Partial Public Class frmMain
             End If
 
         End If
-        If DB.IO(IOrowIndex).SGb = 11 Then Dim LeCalc_SGbase As New LE_Calc_SG(modPublic.Condition.Base)
-        If DB.IO(IOrowIndex).k = 11 Then Dim LeCalc_kNorm As New LE_Calc_k_IsentropicExp(modPublic.Condition.Norm)
+        If DB.IO(IOrowIndex).SGb = IO.Calculated Then Dim LeCalc_SGbase As New LE_Calc_SG(modPublic.Condition.Base)
+        If DB.IO(IOrowIndex).k = IO.Calculated Then Dim LeCalc_kNorm As New LE_Calc_k_IsentropicExp(modPublic.Condition.Norm)
 
 
         Dim PressureDPval As Single
