@@ -14,12 +14,12 @@ Partial Public Class frmMain
         Dim ConstantLine2 As ConstantLine
         Dim i As Integer, StepDP As Single
         Dim StepFlow As Single
-        Dim CurrentDP As Single, DPerrorHigh As Single
+        Dim CurrentError As Single, ErrorHigh As Single
         Dim ZST As Single, MeterTurndown As Single
         Dim FlowMaxFt3m As Single, FlowMinFt3m  As Single
         Dim FlowMinStrip As Single, FlowMaxStrip As Single
         Dim CurrentFlowStrip As Double
-        Dim MaxFlowLmh2o  As Double, CutOffFlow  As Double
+        Dim DPlimit  As Double, CutOffFlow  As Double
         Dim CutoffDP As Single
         Dim MaxRange As Single
         Dim FlowLmh2o As Double
@@ -30,8 +30,8 @@ Partial Public Class frmMain
         Dim DensityRatio  As Single
         Dim Series3 As Series
         Dim MaxGraphFlow As Single
-        Dim Loop1Step As Single
-        Dim Series1YValue As Single
+        Dim PointFlow As Single
+        Dim PointValue As Single
         Dim UseDensity As Boolean
         Diagram = ChartControl1.Diagram
         ConstantLine1 = Diagram.AxisX.ConstantLines(3)
@@ -113,12 +113,12 @@ Partial Public Class frmMain
         ' Error is CutoffDP divided by flow plus Accuracy. Example: ZeroStability 0.1 and MaxLbm
         ' 20 give CutoffDP 2; at flow 10 with Accuracy 0.1 the error is 0.2 + 0.1 = 0.3. A zero
         ' flow gives Single Infinity rather than an exception.
-        CurrentDP = (CutoffDP / FlowMinFt3m) + Accuracy
-        DPerrorHigh = (CutoffDP / FlowMaxFt3m) + Accuracy
+        CurrentError = (CutoffDP / FlowMinFt3m) + Accuracy
+        ErrorHigh = (CutoffDP / FlowMaxFt3m) + Accuracy
 
         'Set error values
-        lblMinError.Text = Format(CurrentDP, "±0.00")
-        lblMaxError.Text = Format(DPerrorHigh, "±0.00")
+        lblMinError.Text = Format(CurrentError, "±0.00")
+        lblMaxError.Text = Format(ErrorHigh, "±0.00")
         'DP calculation
 
         StepDP = (MaxRange - MaxGraphFlow) / 100.0001
@@ -129,11 +129,11 @@ Partial Public Class frmMain
         ' leaves CutOffFlow and CurrentFlowStrip at 0 for the constant lines.
         If MaxRange <> 0 And MaxGraphFlow <> 0 Then
             For GraphFlow = MaxGraphFlow To MaxRange Step StepDP
-                CurrentDP = (CutoffDP / FlowLmh2o) + Accuracy
+                CurrentError = (CutoffDP / FlowLmh2o) + Accuracy
                 ' Series IDs: 1 and 2 are the plus and minus error band, 3 is pressure loss and 8
                 ' is Reynolds. All four share the same flow value.
-                GraphPointsArray.Add(New clsChartPoint(1, GraphFlow, CurrentDP))
-                GraphPointsArray.Add(New clsChartPoint(2, GraphFlow, CurrentDP * -1))
+                GraphPointsArray.Add(New clsChartPoint(1, GraphFlow, CurrentError))
+                GraphPointsArray.Add(New clsChartPoint(2, GraphFlow, CurrentError * -1))
 
                 GraphPointsArray.Add(New clsChartPoint(3, GraphFlow, DPcurveArray(PressurePoint)))
                 GraphPointsArray.Add(New clsChartPoint(8, GraphFlow, RDcurveArray(PressurePoint)))
@@ -145,21 +145,21 @@ Partial Public Class frmMain
             ChartControl1.RefreshData()
 
             'Calculate Flow values where DP hits 30PSIA
-            MaxFlowLmh2o = ConvertPSIAtoSelectedDPUnits(30)
+            DPlimit = ConvertPSIAtoSelectedDPUnits(30)
             ' CutOffFlow is the flow where Series(0) reaches 0.5, and CurrentFlowStrip is where
             ' Series(2) reaches the DP limit.
             CutOffFlow = GetFlowValue(ChartControl1.Series(0), 0.5)
-            CurrentFlowStrip = GetFlowValue(ChartControl1.Series(2), MaxFlowLmh2o)
+            CurrentFlowStrip = GetFlowValue(ChartControl1.Series(2), DPlimit)
 
             'Check if CutOffFlow troubles 
             If Double.IsNaN(CutOffFlow) Then
                 If Series1.Points.Count <> 0 Then
-                    Dim LastSeries1XValue As Single = Series1.Points(0).Values(0)
-                    Dim firstSeries1XValue As Single = Series1.Points(Series1.Points.Count - 1).Values(0)
-                    If LastSeries1XValue < 0.5 Then
+                    Dim FirstPointY As Single = Series1.Points(0).Values(0)
+                    Dim LastPointY As Single = Series1.Points(Series1.Points.Count - 1).Values(0)
+                    If FirstPointY < 0.5 Then
                         CutOffFlow = MaxGraphFlow
                     Else
-                        If firstSeries1XValue > 0.5 Then CutOffFlow = MaxRange
+                        If LastPointY > 0.5 Then CutOffFlow = MaxRange
                     End If
                 End If
             End If
@@ -167,12 +167,12 @@ Partial Public Class frmMain
             'Check if CutOffFlowStrip troubles 
             If Double.IsNaN(CurrentFlowStrip) Then
                 If Series3.Points.Count <> 0 Then
-                    Dim LastSeries1XValue As Single = Series3.Points(0).Values(0)
-                    Dim firstSeries1XValue As Single = Series3.Points(Series3.Points.Count - 1).Values(0)
-                    If MaxFlowLmh2o < LastSeries1XValue Then
+                    Dim FirstPointY As Single = Series3.Points(0).Values(0)
+                    Dim LastPointY As Single = Series3.Points(Series3.Points.Count - 1).Values(0)
+                    If DPlimit < FirstPointY Then
                         CurrentFlowStrip = MaxGraphFlow
                     Else
-                        If MaxFlowLmh2o > firstSeries1XValue Then CurrentFlowStrip = MaxRange
+                        If DPlimit > LastPointY Then CurrentFlowStrip = MaxRange
                     End If
                 End If
             End If
@@ -184,15 +184,15 @@ Partial Public Class frmMain
             If Series1.Points.Count <> 0 Then
                 Loop1 = 0
                 Do
-                    Loop1Step = Series1.Points(Loop1).Argument
-                    Series1YValue = Series1.Points(Loop1).Values(0)
-                    If Loop1Step >= CutOffFlow Then
+                    PointFlow = Series1.Points(Loop1).Argument
+                    PointValue = Series1.Points(Loop1).Values(0)
+                    If PointFlow >= CutOffFlow Then
                         GraphPointsArray.Add(New clsChartPoint(5, CutOffFlow, Accuracy))
                         GraphPointsArray.Add(New clsChartPoint(6, CutOffFlow, Accuracy * -1))
                         Exit Do
                     Else
-                        GraphPointsArray.Add(New clsChartPoint(5, Loop1Step, Series1YValue))
-                        GraphPointsArray.Add(New clsChartPoint(6, Loop1Step, Series1YValue * -1))
+                        GraphPointsArray.Add(New clsChartPoint(5, PointFlow, PointValue))
+                        GraphPointsArray.Add(New clsChartPoint(6, PointFlow, PointValue * -1))
                     End If
 
                     Loop1 = Loop1 + 1
@@ -205,13 +205,13 @@ Partial Public Class frmMain
             ' points.
             If CurrentFlowStrip < MaxRange Then
                 For Loop1 = 99 To 0 Step -1
-                    Loop1Step = Series3.Points(Loop1).Argument
-                    Series1YValue = Series3.Points(Loop1).Values(0)
-                    If Loop1Step <= CurrentFlowStrip Then
-                        GraphPointsArray.Add(New clsChartPoint(7, CurrentFlowStrip, MaxFlowLmh2o))
+                    PointFlow = Series3.Points(Loop1).Argument
+                    PointValue = Series3.Points(Loop1).Values(0)
+                    If PointFlow <= CurrentFlowStrip Then
+                        GraphPointsArray.Add(New clsChartPoint(7, CurrentFlowStrip, DPlimit))
                         Exit For
                     Else
-                        GraphPointsArray.Add(New clsChartPoint(7, Loop1Step, Series1YValue))
+                        GraphPointsArray.Add(New clsChartPoint(7, PointFlow, PointValue))
                     End If
                 Next
             End If
@@ -254,7 +254,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub CalculateDPcurve()
-        Dim GasID As Single
+        Dim MeterID As Single
         Dim I As Integer
         Dim FlowIncr As Single
         Dim FlowNorm As Single
@@ -264,10 +264,10 @@ Partial Public Class frmMain
 
         'Select Meter diameter according to the model and ID selected
         If Not DB.CoriolisProperties Is Nothing Then
-            ' If no model matches, GasID stays 0 and is passed on as the diameter.
+            ' If no model matches, MeterID stays 0 and is passed on as the diameter.
             For I = 0 To DB.CoriolisProperties.GetUpperBound(0)
                 If DB.CoriolisProperties(I).ModelNo = Results.MeterModel Then
-                    GasID = DB.CoriolisProperties(I).ID
+                    MeterID = DB.CoriolisProperties(I).ID
                     Exit For
                 End If
             Next I
@@ -286,8 +286,8 @@ Partial Public Class frmMain
             ' values, and FormVariables.FlowNorm is left one step past it.
             Results.Clear()
             FormVariables.FlowNorm = FlowNorm
-            Results.D = GasID
-            FormVariables.CoriolisID = GasID
+            Results.D = MeterID
+            FormVariables.CoriolisID = MeterID
             RE_Calc = New LE_Calc_RD(Condition.Norm)
             RDcurveArray(XLoop) = RE_Calc.RD
             DP_Calc = New LE_Calc_hw(Condition.Norm)
@@ -375,7 +375,7 @@ Partial Public Class frmMain
             cboZmethod.Enabled = True
         End If
     End Sub
-    Private Sub chkLegend_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowLegend.CheckedChanged
+    Private Sub chkShowLegend_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowLegend.CheckedChanged
         If chkShowLegend.Checked = True Then ChartControl1.Legend.Visible = True Else ChartControl1.Legend.Visible = False
     End Sub
 
@@ -426,14 +426,14 @@ Partial Public Class frmMain
 
     End Sub
 
-    Dim aa As String
+    Dim PreviousFluidMedium As String
     Private Sub cboFluidMedium_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFluidMedium.SelectedIndexChanged
         Dim Loop1 As Integer
         Dim tmpStr As String, SelUnit As String
         Dim LoopID As Integer
-        ' aa holds the previous medium, so the lists are only rebuilt when the medium text
-        ' actually changes.
-        If Not cboFluidMedium.Text = aa Then
+        ' PreviousFluidMedium holds the previous medium, so the lists are only rebuilt when the
+        ' medium text actually changes.
+        If Not cboFluidMedium.Text = PreviousFluidMedium Then
             cboFluidType.Items.Clear()
 
             ' The current flow unit is remembered so it can be reselected after the unit list is
@@ -491,19 +491,19 @@ Partial Public Class frmMain
 
 
                     cboUnitsFlow.Items.Clear()
-                    Dim G As Integer
+                    Dim SteamUnitIndex As Integer
                     ' Steam lists only units whose Volume flag is False.
                     For LoopID = 0 To DB.FlowParameters.GetUpperBound(0)
                         If DB.FlowParameters(LoopID).Volume = False Then
                             cboUnitsFlow.Items.Add(DB.FlowParameters(LoopID).Units)
-                            If DB.FlowParameters(LoopID).FileID = 2 Then G = cboUnitsFlow.Items.Count - 1
+                            If DB.FlowParameters(LoopID).FileID = 2 Then SteamUnitIndex = cboUnitsFlow.Items.Count - 1
                         End If
                     Next LoopID
-                    cboUnitsFlow.SelectedIndex = G
+                    cboUnitsFlow.SelectedIndex = SteamUnitIndex
 
             End Select
         End If
-        aa = cboFluidMedium.Text
+        PreviousFluidMedium = cboFluidMedium.Text
     End Sub
 
     Private Sub cboFluidType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFluidType.SelectedIndexChanged

@@ -12,10 +12,10 @@ Partial Public Class frmMain
     Private Sub LoadMeterSelectionGrid()
 
         Dim SelectedMeterIndex As Integer
-        Dim H20DensitySelect As Single = FormVariables.DensityMin
-        Dim H20DensityMax As Single = FormVariables.DensityMax
-        Dim Flow As Single
-        Dim FlowConverted As Single
+        Dim FluidDensityMin As Single = FormVariables.DensityMin
+        Dim FluidDensityMax As Single = FormVariables.DensityMax
+        Dim MeterMinFlow As Single
+        Dim MeterMaxFlow As Single
         Dim InRangeMin As String
         Dim InRangeMax As String
         Dim Model As String
@@ -45,22 +45,22 @@ Partial Public Class frmMain
         Timer1.Enabled = False
         For MasterListIndex = 0 To DB.CoriolisProperties.GetUpperBound(0)
             Model = DB.CoriolisProperties(MasterListIndex).ModelNo
-            Flow = DB.CoriolisProperties(MasterListIndex).MinLbm
-            FlowConverted = DB.CoriolisProperties(MasterListIndex).MaxLbm
+            MeterMinFlow = DB.CoriolisProperties(MasterListIndex).MinLbm
+            MeterMaxFlow = DB.CoriolisProperties(MasterListIndex).MaxLbm
             ' The meter's low limit is converted at the minimum density and its high limit at the
             ' maximum density, so the two columns reflect different density cases.
-            Flow = Convert_Lbm_to_SelectedUnit(Flow, H20DensitySelect)
-            FlowConverted = Convert_Lbm_to_SelectedUnit(FlowConverted, H20DensityMax)
-            MinFlowString = FormatSigFig(Flow, 3)
-            MaxFlowString = FormatSigFig(FlowConverted, 3)
+            MeterMinFlow = Convert_Lbm_to_SelectedUnit(MeterMinFlow, FluidDensityMin)
+            MeterMaxFlow = Convert_Lbm_to_SelectedUnit(MeterMaxFlow, FluidDensityMax)
+            MinFlowString = FormatSigFig(MeterMinFlow, 3)
+            MaxFlowString = FormatSigFig(MeterMaxFlow, 3)
             ' A user max more than 25% above the meter max gives "No", and anything up to that
             ' gives "Close" with the excess. For a meter max of 100, a user max of 120 gives 96 ≤
             ' 100, so "Close (+20.00)". A user max of 130 gives 104 > 100, so "No".
-            If userflowmax > FlowConverted Then
-                If userflowmax * 0.8 > FlowConverted Then
+            If userflowmax > MeterMaxFlow Then
+                If userflowmax * 0.8 > MeterMaxFlow Then
                     InRangeMax = "No"
                 Else
-                    InRangeMax = "Close (+" & Format(userflowmax - FlowConverted, "0.00") & ")"
+                    InRangeMax = "Close (+" & Format(userflowmax - MeterMaxFlow, "0.00") & ")"
                 End If
             Else
                 InRangeMax = "Yes"
@@ -68,11 +68,11 @@ Partial Public Class frmMain
             ' The low end mirrors this: the user min may sit up to a factor of 1.25 below the
             ' meter min. For a meter min of 10, a user min of 9 gives 11.25 ≥ 10, so "Close
             ' (-1.00)". A user min of 7 gives 8.75 < 10, so "No".
-            If userflowmin < Flow Then
-                If userflowmin * 1.25 < Flow Then
+            If userflowmin < MeterMinFlow Then
+                If userflowmin * 1.25 < MeterMinFlow Then
                     InRangeMin = "No"
                 Else
-                    InRangeMin = "Close (-" & Format(Flow - userflowmin, "0.00") & ")"
+                    InRangeMin = "Close (-" & Format(MeterMinFlow - userflowmin, "0.00") & ")"
                 End If
             Else
                 InRangeMin = "Yes"
@@ -170,9 +170,9 @@ Partial Public Class frmMain
         Results.D = ID
         FormVariables.CoriolisID = ID
 
-        Dim hwCoriolis As LE_Calc_RD
+        Dim RDcoriolis As LE_Calc_RD
 
-        hwCoriolis = New LE_Calc_RD(Condition.Norm)
+        RDcoriolis = New LE_Calc_RD(Condition.Norm)
         Dim MeterNorm As New LE_Calc_hw(Condition.Norm)
         Hw = MeterNorm.hw
         ErrDP = CheckPLossLine(Hw)
@@ -283,7 +283,7 @@ Partial Public Class frmMain
 
 #Region "Save & Open Methods"
 
-    Private Sub Form1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmMain_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Alt+D toggles tab page index 7 and switches to it when shown, so the tab control must
         ' have at least eight pages.
         If e.KeyCode = Keys.D AndAlso e.Modifiers = Keys.Alt Then
@@ -299,7 +299,7 @@ Partial Public Class frmMain
         Dim strpath As String
         Dim writer As StreamWriter
         Dim myProperties As clsFormVariables
-        Dim TagID As Single
+        Dim SensorID As Single
         Dim i As Integer
 
 
@@ -308,11 +308,11 @@ Partial Public Class frmMain
 
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-            ' TagID stays 0 when there is no database or no model matches.
+            ' SensorID stays 0 when there is no database or no model matches.
             If DB.CoriolisProperties Is Nothing = False Then
                 For i = 0 To DB.CoriolisProperties.GetUpperBound(0)
                     If DB.CoriolisProperties(i).ModelNo = Results.MeterModel Then
-                        TagID = DB.CoriolisProperties(i).FileID
+                        SensorID = DB.CoriolisProperties(i).FileID
                         Exit For
                     End If
                 Next
@@ -329,7 +329,7 @@ Partial Public Class frmMain
             writer.Write("Database Version=" & DB.VersionMajor & "." & DB.VersionMinor & ControlChars.CrLf)
             writer.Write("Creation Date=" & Now & ControlChars.CrLf & ControlChars.CrLf)
             writer.Write("Sensor=" & Results.MeterModel & ControlChars.CrLf)
-            writer.Write("SensorID=" & TagID & ControlChars.CrLf)
+            writer.Write("SensorID=" & SensorID & ControlChars.CrLf)
             ' Combo choices are stored as IDs and read back through GetDropDownText or
             ' GetFileIDtext.
             writer.Write(cboFluidMedium.Name & "=" & GetDropDownID(myProperties.FluidMedium) & ControlChars.CrLf)

@@ -41,12 +41,12 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub navBarControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navBarControl.MouseMove
+    Private Sub navBarControl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navBarControl.MouseMove
         Dim p As New Point(e.X, e.Y)
         ShowHitInfo(navBarControl.CalcHitInfo(p), p)
     End Sub
 
-    Private Sub navBarControl1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles navBarControl.MouseLeave
+    Private Sub navBarControl_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles navBarControl.MouseLeave
         ShowHitInfo(Nothing, Point.Empty)
     End Sub
 
@@ -54,7 +54,7 @@ Partial Public Class frmMain
     ''' The item's position in the whole item collection is also used as the tab page index, so nav
     ''' items and tab pages must stay in the same order.
     ''' </summary>
-    Private Sub navBarControl1_LinkClicked(ByVal sender As System.Object, _
+    Private Sub navBarControl_LinkClicked(ByVal sender As System.Object, _
                                       ByVal e As DevExpress.XtraNavBar.NavBarLinkEventArgs) Handles navBarControl.LinkClicked
 
         Dim GroupIndex, TabPageIndex As Integer
@@ -425,11 +425,11 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Copies the form state into strFormVariables. It also shows or hides btnEditBase as a side
+    ''' Copies the form state into myFormVariables. It also shows or hides btnEditBase as a side
     ''' effect.
     ''' </summary>
-    Private Sub ReadForm(ByRef strFormVariables As clsFormVariables)
-        With strFormVariables
+    Private Sub ReadForm(ByRef myFormVariables As clsFormVariables)
+        With myFormVariables
 
 
             .CustomFluidProperties = chkCustomFluid.Checked

@@ -25,7 +25,7 @@ Partial Public Class frmMain
     ' MODIFIED: 01Feb12 - Cleaned up
     '========================================================================
     Private Sub FillReport(ByRef report As XtraReport1)
-        Dim errorDpVelocityAtDPMax As LE_Calc_Vf
+        Dim velocityCalc As LE_Calc_Vf
         Dim flowMin As Single, flowMax As Single
         Dim flowRange As Single
         ' The upper bound is 8, so indices 0 to 8 exist. Index 0 is never used, and entries 1 to 8
@@ -35,9 +35,9 @@ Partial Public Class frmMain
         Dim Volume As Boolean = False
         Dim Metric As Boolean
         Dim Gauge As String
-        Dim Series As DevExpress.XtraCharts.Series
-        Dim DeltaPSeries As DevExpress.XtraCharts.Series
-        Dim resultsError(8) As String
+        Dim PressureLossSeries As DevExpress.XtraCharts.Series
+        Dim ReynoldsSeries As DevExpress.XtraCharts.Series
+        Dim columnText(8) As String
         Dim FlowRateUnits As String
         Dim Radix_Sep As String = Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator.ToString()
 
@@ -49,7 +49,7 @@ Partial Public Class frmMain
         ' If the max condition's flow is below the min's, flowRange is negative and the points run
         ' downward.
         flowRange = flowMax - flowMin
-        errorDpVelocityAtDPMax = New LE_Calc_Vf(Condition.Min)
+        velocityCalc = New LE_Calc_Vf(Condition.Min)
 
         ' This runs before cboFlowUnitConversion.Text is read, both in the loop below and in
         ' GetFlowRateMassVolumeConversion.
@@ -80,8 +80,8 @@ Partial Public Class frmMain
         flowPoint(8) = flowMax
 
         ' This code was used for calculating the flowpoint at certain error curve series (order of the series in the Chart Control1)
-        Series = ChartControl1.Series(2)
-        DeltaPSeries = ChartControl1.Series(7)
+        PressureLossSeries = ChartControl1.Series(2)
+        ReynoldsSeries = ChartControl1.Series(7)
 
         ' This code locates the good unit for flowrate
         If Not DB.FlowParameters Is Nothing Then
@@ -178,86 +178,86 @@ Partial Public Class frmMain
 
             'Mass/Volume Flow Rates
             If Volume = True Then
-                resultsError(1) = FormatSigFig(flowPoint(1), 3)
-                resultsError(2) = FormatSigFig(flowPoint(2), 3)
-                resultsError(3) = FormatSigFig(flowPoint(3), 3)
-                resultsError(4) = FormatSigFig(flowPoint(4), 3)
-                resultsError(5) = FormatSigFig(flowPoint(5), 3)
-                resultsError(6) = FormatSigFig(flowPoint(6), 3)
-                resultsError(7) = FormatSigFig(flowPoint(7), 3)
-                resultsError(8) = FormatSigFig(flowPoint(8), 3)
+                columnText(1) = FormatSigFig(flowPoint(1), 3)
+                columnText(2) = FormatSigFig(flowPoint(2), 3)
+                columnText(3) = FormatSigFig(flowPoint(3), 3)
+                columnText(4) = FormatSigFig(flowPoint(4), 3)
+                columnText(5) = FormatSigFig(flowPoint(5), 3)
+                columnText(6) = FormatSigFig(flowPoint(6), 3)
+                columnText(7) = FormatSigFig(flowPoint(7), 3)
+                columnText(8) = FormatSigFig(flowPoint(8), 3)
 
                 ' The eight strings are aligned as one group, after all are formatted and before
-                ' any is copied to a cell. resultsError is reused for every column, so each block
+                ' any is copied to a cell. columnText is reused for every column, so each block
                 ' refills entries 1 to 8 before this call.
-                LineUpDecimalPointsInColumn(resultsError)
-                .tbResultsVolumeFlow1.Text = resultsError(1)
-                .tbResultsVolumeFlow2.Text = resultsError(2)
-                .tbResultsVolumeFlow3.Text = resultsError(3)
-                .tbResultsVolumeFlow4.Text = resultsError(4)
-                .tbResultsVolumeFlow5.Text = resultsError(5)
-                .tbResultsVolumeFlow6.Text = resultsError(6)
-                .tbResultsVolumeFlow7.Text = resultsError(7)
-                .tbResultsVolumeFlow8.Text = resultsError(8)
+                LineUpDecimalPointsInColumn(columnText)
+                .tbResultsVolumeFlow1.Text = columnText(1)
+                .tbResultsVolumeFlow2.Text = columnText(2)
+                .tbResultsVolumeFlow3.Text = columnText(3)
+                .tbResultsVolumeFlow4.Text = columnText(4)
+                .tbResultsVolumeFlow5.Text = columnText(5)
+                .tbResultsVolumeFlow6.Text = columnText(6)
+                .tbResultsVolumeFlow7.Text = columnText(7)
+                .tbResultsVolumeFlow8.Text = columnText(8)
                 .tbResultsVolumeFlowUnits.Text = lblUnitFlow.Text
 
-                resultsError(1) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(1), Volume, Metric), 3)
-                resultsError(2) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(2), Volume, Metric), 3)
-                resultsError(3) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(3), Volume, Metric), 3)
-                resultsError(4) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(4), Volume, Metric), 3)
-                resultsError(5) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(5), Volume, Metric), 3)
-                resultsError(6) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(6), Volume, Metric), 3)
-                resultsError(7) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(7), Volume, Metric), 3)
-                resultsError(8) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(8), Volume, Metric), 3)
-                LineUpDecimalPointsInColumn(resultsError)
-                .tbResultsMassFlow1.Text = resultsError(1)
-                .tbResultsMassFlow2.Text = resultsError(2)
-                .tbResultsMassFlow3.Text = resultsError(3)
-                .tbResultsMassFlow4.Text = resultsError(4)
-                .tbResultsMassFlow5.Text = resultsError(5)
-                .tbResultsMassFlow6.Text = resultsError(6)
-                .tbResultsMassFlow7.Text = resultsError(7)
-                .tbResultsMassFlow8.Text = resultsError(8)
+                columnText(1) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(1), Volume, Metric), 3)
+                columnText(2) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(2), Volume, Metric), 3)
+                columnText(3) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(3), Volume, Metric), 3)
+                columnText(4) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(4), Volume, Metric), 3)
+                columnText(5) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(5), Volume, Metric), 3)
+                columnText(6) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(6), Volume, Metric), 3)
+                columnText(7) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(7), Volume, Metric), 3)
+                columnText(8) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(8), Volume, Metric), 3)
+                LineUpDecimalPointsInColumn(columnText)
+                .tbResultsMassFlow1.Text = columnText(1)
+                .tbResultsMassFlow2.Text = columnText(2)
+                .tbResultsMassFlow3.Text = columnText(3)
+                .tbResultsMassFlow4.Text = columnText(4)
+                .tbResultsMassFlow5.Text = columnText(5)
+                .tbResultsMassFlow6.Text = columnText(6)
+                .tbResultsMassFlow7.Text = columnText(7)
+                .tbResultsMassFlow8.Text = columnText(8)
                 .tbResultsMassFlowUnits.Text = FlowRateUnits
             Else
-                resultsError(1) = FormatSigFig(flowPoint(1), 3)
-                resultsError(2) = FormatSigFig(flowPoint(2), 3)
-                resultsError(3) = FormatSigFig(flowPoint(3), 3)
-                resultsError(4) = FormatSigFig(flowPoint(4), 3)
-                resultsError(5) = FormatSigFig(flowPoint(5), 3)
-                resultsError(6) = FormatSigFig(flowPoint(6), 3)
-                resultsError(7) = FormatSigFig(flowPoint(7), 3)
-                resultsError(8) = FormatSigFig(flowPoint(8), 3)
-                LineUpDecimalPointsInColumn(resultsError)
+                columnText(1) = FormatSigFig(flowPoint(1), 3)
+                columnText(2) = FormatSigFig(flowPoint(2), 3)
+                columnText(3) = FormatSigFig(flowPoint(3), 3)
+                columnText(4) = FormatSigFig(flowPoint(4), 3)
+                columnText(5) = FormatSigFig(flowPoint(5), 3)
+                columnText(6) = FormatSigFig(flowPoint(6), 3)
+                columnText(7) = FormatSigFig(flowPoint(7), 3)
+                columnText(8) = FormatSigFig(flowPoint(8), 3)
+                LineUpDecimalPointsInColumn(columnText)
 
-                .tbResultsMassFlow1.Text = resultsError(1)
-                .tbResultsMassFlow2.Text = resultsError(2)
-                .tbResultsMassFlow3.Text = resultsError(3)
-                .tbResultsMassFlow4.Text = resultsError(4)
-                .tbResultsMassFlow5.Text = resultsError(5)
-                .tbResultsMassFlow6.Text = resultsError(6)
-                .tbResultsMassFlow7.Text = resultsError(7)
-                .tbResultsMassFlow8.Text = resultsError(8)
+                .tbResultsMassFlow1.Text = columnText(1)
+                .tbResultsMassFlow2.Text = columnText(2)
+                .tbResultsMassFlow3.Text = columnText(3)
+                .tbResultsMassFlow4.Text = columnText(4)
+                .tbResultsMassFlow5.Text = columnText(5)
+                .tbResultsMassFlow6.Text = columnText(6)
+                .tbResultsMassFlow7.Text = columnText(7)
+                .tbResultsMassFlow8.Text = columnText(8)
                 .tbResultsMassFlowUnits.Text = lblUnitFlow.Text
 
-                resultsError(1) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(1), Volume, Metric), 3)
-                resultsError(2) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(2), Volume, Metric), 3)
-                resultsError(3) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(3), Volume, Metric), 3)
-                resultsError(4) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(4), Volume, Metric), 3)
-                resultsError(5) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(5), Volume, Metric), 3)
-                resultsError(6) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(6), Volume, Metric), 3)
-                resultsError(7) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(7), Volume, Metric), 3)
-                resultsError(8) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(8), Volume, Metric), 3)
-                LineUpDecimalPointsInColumn(resultsError)
+                columnText(1) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(1), Volume, Metric), 3)
+                columnText(2) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(2), Volume, Metric), 3)
+                columnText(3) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(3), Volume, Metric), 3)
+                columnText(4) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(4), Volume, Metric), 3)
+                columnText(5) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(5), Volume, Metric), 3)
+                columnText(6) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(6), Volume, Metric), 3)
+                columnText(7) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(7), Volume, Metric), 3)
+                columnText(8) = FormatSigFig(GetFlowRateMassVolumeConversion(flowPoint(8), Volume, Metric), 3)
+                LineUpDecimalPointsInColumn(columnText)
 
-                .tbResultsVolumeFlow1.Text = resultsError(1)
-                .tbResultsVolumeFlow2.Text = resultsError(2)
-                .tbResultsVolumeFlow3.Text = resultsError(3)
-                .tbResultsVolumeFlow4.Text = resultsError(4)
-                .tbResultsVolumeFlow5.Text = resultsError(5)
-                .tbResultsVolumeFlow6.Text = resultsError(6)
-                .tbResultsVolumeFlow7.Text = resultsError(7)
-                .tbResultsVolumeFlow8.Text = resultsError(8)
+                .tbResultsVolumeFlow1.Text = columnText(1)
+                .tbResultsVolumeFlow2.Text = columnText(2)
+                .tbResultsVolumeFlow3.Text = columnText(3)
+                .tbResultsVolumeFlow4.Text = columnText(4)
+                .tbResultsVolumeFlow5.Text = columnText(5)
+                .tbResultsVolumeFlow6.Text = columnText(6)
+                .tbResultsVolumeFlow7.Text = columnText(7)
+                .tbResultsVolumeFlow8.Text = columnText(8)
                 .tbResultsVolumeFlowUnits.Text = FlowRateUnits
             End If
 
@@ -274,66 +274,66 @@ Partial Public Class frmMain
 
             'Pressure Loss  (delta-P)
 
-            resultsError(1) = lblMinDP.Text
+            columnText(1) = lblMinDP.Text
             ' Pressure loss uses four significant figures for rows 2 to 7, one more than the flow
             ' columns.
-            resultsError(2) = FormatSigFig(GetSeriesValue(Series, flowPoint(2)), 4)
-            resultsError(3) = FormatSigFig(GetSeriesValue(Series, flowPoint(3)), 4)
-            resultsError(4) = FormatSigFig(GetSeriesValue(Series, flowPoint(4)), 4)
-            resultsError(5) = FormatSigFig(GetSeriesValue(Series, flowPoint(5)), 4)
-            resultsError(6) = FormatSigFig(GetSeriesValue(Series, flowPoint(6)), 4)
-            resultsError(7) = FormatSigFig(GetSeriesValue(Series, flowPoint(7)), 4)
-            resultsError(8) = lblMaxDP.Text
-            LineUpDecimalPointsInColumn(resultsError)
-            .tbResultsPL1.Text = resultsError(1)
-            .tbResultsPL2.Text = resultsError(2)
-            .tbResultsPL3.Text = resultsError(3)
-            .tbResultsPL4.Text = resultsError(4)
-            .tbResultsPL5.Text = resultsError(5)
-            .tbResultsPL6.Text = resultsError(6)
-            .tbResultsPL7.Text = resultsError(7)
-            .tbResultsPL8.Text = resultsError(8)
+            columnText(2) = FormatSigFig(GetSeriesValue(PressureLossSeries, flowPoint(2)), 4)
+            columnText(3) = FormatSigFig(GetSeriesValue(PressureLossSeries, flowPoint(3)), 4)
+            columnText(4) = FormatSigFig(GetSeriesValue(PressureLossSeries, flowPoint(4)), 4)
+            columnText(5) = FormatSigFig(GetSeriesValue(PressureLossSeries, flowPoint(5)), 4)
+            columnText(6) = FormatSigFig(GetSeriesValue(PressureLossSeries, flowPoint(6)), 4)
+            columnText(7) = FormatSigFig(GetSeriesValue(PressureLossSeries, flowPoint(7)), 4)
+            columnText(8) = lblMaxDP.Text
+            LineUpDecimalPointsInColumn(columnText)
+            .tbResultsPL1.Text = columnText(1)
+            .tbResultsPL2.Text = columnText(2)
+            .tbResultsPL3.Text = columnText(3)
+            .tbResultsPL4.Text = columnText(4)
+            .tbResultsPL5.Text = columnText(5)
+            .tbResultsPL6.Text = columnText(6)
+            .tbResultsPL7.Text = columnText(7)
+            .tbResultsPL8.Text = columnText(8)
 
             'Velocity 
-            resultsError(1) = lblMinVelocity.Text
+            columnText(1) = lblMinVelocity.Text
             ' Velocity for rows 2 to 7 comes from the calculator built with Condition.Min at the
             ' top of this routine.
-            resultsError(2) = FormatSigFig(errorDpVelocityAtDPMax.CalculateVelocity(flowPoint(2)), 4)
-            resultsError(3) = FormatSigFig(errorDpVelocityAtDPMax.CalculateVelocity(flowPoint(3)), 4)
-            resultsError(4) = FormatSigFig(errorDpVelocityAtDPMax.CalculateVelocity(flowPoint(4)), 4)
-            resultsError(5) = FormatSigFig(errorDpVelocityAtDPMax.CalculateVelocity(flowPoint(5)), 4)
-            resultsError(6) = FormatSigFig(errorDpVelocityAtDPMax.CalculateVelocity(flowPoint(6)), 4)
-            resultsError(7) = FormatSigFig(errorDpVelocityAtDPMax.CalculateVelocity(flowPoint(7)), 4)
-            resultsError(8) = lblMaxVelocity.Text
-            LineUpDecimalPointsInColumn(resultsError)
-            .tbResultsVelocity1.Text = resultsError(1)
-            .tbResultsVelocity2.Text = resultsError(2)
-            .tbResultsVelocity3.Text = resultsError(3)
-            .tbResultsVelocity4.Text = resultsError(4)
-            .tbResultsVelocity5.Text = resultsError(5)
-            .tbResultsVelocity6.Text = resultsError(6)
-            .tbResultsVelocity7.Text = resultsError(7)
-            .tbResultsVelocity8.Text = resultsError(8)
+            columnText(2) = FormatSigFig(velocityCalc.CalculateVelocity(flowPoint(2)), 4)
+            columnText(3) = FormatSigFig(velocityCalc.CalculateVelocity(flowPoint(3)), 4)
+            columnText(4) = FormatSigFig(velocityCalc.CalculateVelocity(flowPoint(4)), 4)
+            columnText(5) = FormatSigFig(velocityCalc.CalculateVelocity(flowPoint(5)), 4)
+            columnText(6) = FormatSigFig(velocityCalc.CalculateVelocity(flowPoint(6)), 4)
+            columnText(7) = FormatSigFig(velocityCalc.CalculateVelocity(flowPoint(7)), 4)
+            columnText(8) = lblMaxVelocity.Text
+            LineUpDecimalPointsInColumn(columnText)
+            .tbResultsVelocity1.Text = columnText(1)
+            .tbResultsVelocity2.Text = columnText(2)
+            .tbResultsVelocity3.Text = columnText(3)
+            .tbResultsVelocity4.Text = columnText(4)
+            .tbResultsVelocity5.Text = columnText(5)
+            .tbResultsVelocity6.Text = columnText(6)
+            .tbResultsVelocity7.Text = columnText(7)
+            .tbResultsVelocity8.Text = columnText(8)
 
             'Reynolds Numbers
-            resultsError(1) = lblMinReynolds.Text
+            columnText(1) = lblMinReynolds.Text
             ' One decimal place is kept, so 12345.67 prints as 12345.7.
-            resultsError(2) = Format(GetSeriesValue(DeltaPSeries, flowPoint(2)), "0.0")
-            resultsError(3) = Format(GetSeriesValue(DeltaPSeries, flowPoint(3)), "0.0")
-            resultsError(4) = Format(GetSeriesValue(DeltaPSeries, flowPoint(4)), "0.0")
-            resultsError(5) = Format(GetSeriesValue(DeltaPSeries, flowPoint(5)), "0.0")
-            resultsError(6) = Format(GetSeriesValue(DeltaPSeries, flowPoint(6)), "0.0")
-            resultsError(7) = Format(GetSeriesValue(DeltaPSeries, flowPoint(7)), "0.0")
-            resultsError(8) = lblMaxReynolds.Text
-            LineUpDecimalPointsInColumn(resultsError)
-            .tbResultsReynolds1.Text = resultsError(1)
-            .tbResultsReynolds2.Text = resultsError(2)
-            .tbResultsReynolds3.Text = resultsError(3)
-            .tbResultsReynolds4.Text = resultsError(4)
-            .tbResultsReynolds5.Text = resultsError(5)
-            .tbResultsReynolds6.Text = resultsError(6)
-            .tbResultsReynolds7.Text = resultsError(7)
-            .tbResultsReynolds8.Text = resultsError(8)
+            columnText(2) = Format(GetSeriesValue(ReynoldsSeries, flowPoint(2)), "0.0")
+            columnText(3) = Format(GetSeriesValue(ReynoldsSeries, flowPoint(3)), "0.0")
+            columnText(4) = Format(GetSeriesValue(ReynoldsSeries, flowPoint(4)), "0.0")
+            columnText(5) = Format(GetSeriesValue(ReynoldsSeries, flowPoint(5)), "0.0")
+            columnText(6) = Format(GetSeriesValue(ReynoldsSeries, flowPoint(6)), "0.0")
+            columnText(7) = Format(GetSeriesValue(ReynoldsSeries, flowPoint(7)), "0.0")
+            columnText(8) = lblMaxReynolds.Text
+            LineUpDecimalPointsInColumn(columnText)
+            .tbResultsReynolds1.Text = columnText(1)
+            .tbResultsReynolds2.Text = columnText(2)
+            .tbResultsReynolds3.Text = columnText(3)
+            .tbResultsReynolds4.Text = columnText(4)
+            .tbResultsReynolds5.Text = columnText(5)
+            .tbResultsReynolds6.Text = columnText(6)
+            .tbResultsReynolds7.Text = columnText(7)
+            .tbResultsReynolds8.Text = columnText(8)
 
             'Results Units
             .tbResultsPLUnits.Text = cboUnitsDP.Text
