@@ -220,8 +220,7 @@ Partial Public Class frmMain
         ConstantLine1.AxisValue = CutOffFlow
         ConstantLine2.AxisValue = CurrentFlowStrip
 
-        Dim DiagramChart1 As New XYDiagram
-        DiagramChart1 = ChartControl1.Diagram
+        Dim DiagramChart1 As XYDiagram = ChartControl1.Diagram
 
         DiagramChart1.AxisX.ConstantLines(1).AxisValue = FormVariables.FlowMin
         DiagramChart1.AxisX.ConstantLines(2).AxisValue = FormVariables.FlowMax
@@ -381,8 +380,7 @@ Partial Public Class frmMain
 
 
     Private Sub chkShowFlowRange_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowFlowRange.CheckedChanged
-        Dim Diagram1 As New XYDiagram
-        Diagram1 = ChartControl1.Diagram
+        Dim Diagram1 As XYDiagram = ChartControl1.Diagram
         If chkShowFlowRange.Checked = True Then
             ChartControl1.Series("User Entered Flow Range").Visible = True
             Diagram1.AxisX.ConstantLines.Item(1).Visible = True
@@ -396,8 +394,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub chkShowReynolds_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowReynolds.CheckedChanged
-        Dim Diagram1 As New XYDiagram
-        Diagram1 = ChartControl1.Diagram
+        Dim Diagram1 As XYDiagram = ChartControl1.Diagram
         If chkShowReynolds.Checked = True Then
             ChartControl1.Series("Reynolds").Visible = True
             Diagram1.SecondaryAxesY.Item(1).Visible = True
@@ -409,8 +406,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub chkShowSuggestedRange_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkShowSuggestedRange.CheckedChanged
-        Dim Diagram1 As New XYDiagram
-        Diagram1 = ChartControl1.Diagram
+        Dim Diagram1 As XYDiagram = ChartControl1.Diagram
 
         If chkShowSuggestedRange.Checked = True Then
             ChartControl1.Series("Above advised max DP").Visible = True

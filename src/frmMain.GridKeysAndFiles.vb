@@ -158,10 +158,8 @@ Partial Public Class frmMain
         Timer1.Enabled = False
         Dim Hw As Single
         Dim ID As Single
-        Dim MaxSG As Single
 
         ID = DB.CoriolisProperties(MeterListIndex).ID
-        MaxSG = FormVariables.DensityMax
         Results.Clear()
         Results.MeterModel = DB.CoriolisProperties(MeterListIndex).ModelNo
         ' The checks use the user's maximum flow as the normal flow. This meter's ID is stored in
@@ -403,7 +401,6 @@ Partial Public Class frmMain
     End Sub
     Private Sub iOpen_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles iOpen.ItemClick
 
-        Dim i As Integer
         Dim DecimalSeparator As String
         Dim myStreamReader As StreamReader
         Dim myFileDialog As OpenFileDialog
@@ -411,12 +408,7 @@ Partial Public Class frmMain
         Dim Parts() As String
         Dim Part As String
         Dim myString As String
-        Dim Project As String
         Dim strpath As String
-        Dim LineCount As Integer
-        Dim PipeID As Integer
-        Dim myIDs() As Integer
-        Dim PipeInfo As Integer
 
         myFileDialog = New OpenFileDialog()
 
@@ -432,12 +424,6 @@ Partial Public Class frmMain
             strpath = myFileDialog.FileName  'Get filedialog filepath
             ' Fields are cleared first, so any key missing from the file leaves its field cleared.
             ClearAll()
-            LineCount = 1
-            PipeID = 0
-            PipeInfo = 0
-            i = 0
-            ReDim myIDs(0)
-            Project = ""
             SplitChar = {Convert.ToChar("=")}
 
             'Request text from the specific path.
@@ -448,7 +434,6 @@ Partial Public Class frmMain
                 ' Only Parts(1) is used, so any text after a second "=" is dropped. A matched key
                 ' on a line with no "=" fails, because Parts(1) does not exist.
                 Parts = myString.Split(SplitChar) 'Only read the first part of the line
-                i = Parts.GetUpperBound(0)
                 Part = Parts(0)
                 ' Lines are applied in file order. The version, date and sensor lines match no
                 ' case and are skipped.
@@ -544,7 +529,6 @@ Partial Public Class frmMain
                         txtZnorm.Text = FormatDecimalSeparator(Parts(1), DecimalSeparator)
 
                 End Select
-                LineCount += 1
             Loop
             End Using
             UpdateNavBar(0, 0)

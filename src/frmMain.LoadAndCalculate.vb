@@ -629,7 +629,7 @@ Partial Public Class frmMain
     Private Function GetSeriesValue(series As Series, TargetX As Double) As Double
         Dim XCoord1 As Double
         Dim Ycord1 As Double
-        Dim XCoord2 As Object
+        Dim XCoord2 As Double
         Dim Ycord2 As Double
         Dim interPolatedx As Double
 

@@ -140,8 +140,8 @@ Partial Public Class frmMain
         For i = 0 To 8
             xTabControl1.TabPages(i).PageVisible = False
             If i <= 6 Then
-                CType(navBarControl.Items(i), NavBarItem).SmallImageIndex = -1
-                CType(navBarControl.Items(i), NavBarItem).Appearance.ForeColor = Color.FromArgb(30, 57, 91)
+                navBarControl.Items(i).SmallImageIndex = -1
+                navBarControl.Items(i).Appearance.ForeColor = Color.FromArgb(30, 57, 91)
             End If
         Next
 
@@ -167,7 +167,7 @@ Partial Public Class frmMain
 
         UpdateNavBarControlIcons(TabPageIndex)
 
-        CType(navBarControl.Items(TabPageIndex), NavBarItem).Appearance.ForeColor = Color.Blue
+        navBarControl.Items(TabPageIndex).Appearance.ForeColor = Color.Blue
 
     End Sub
 
@@ -182,11 +182,11 @@ Partial Public Class frmMain
         Dim i As Integer
 
         For i = 0 To 7
-            CType(navBarControl.Items(i), NavBarItem).SmallImageIndex = -1
-            CType(navBarControl.Items(i), NavBarItem).Appearance.ForeColor = Color.FromArgb(30, 57, 91)
+            navBarControl.Items(i).SmallImageIndex = -1
+            navBarControl.Items(i).Appearance.ForeColor = Color.FromArgb(30, 57, 91)
         Next
         UpdateNavBarControlIcons(xTabControl1.SelectedTabPageIndex)
-        CType(navBarControl.Items(xTabControl1.SelectedTabPageIndex), NavBarItem).Appearance.ForeColor = Color.Blue
+        navBarControl.Items(xTabControl1.SelectedTabPageIndex).Appearance.ForeColor = Color.Blue
 
         If xTabControl1.SelectedTabPageIndex = 1 Then
             LoadMeterSelectionGrid()
@@ -206,30 +206,30 @@ Partial Public Class frmMain
     Private Sub UpdateNavBarControlIcons(ByVal SelectedNavBarControlIndex As Integer)
 
         If ValidFluidEntry() Then
-            CType(navBarControl.Items(0), NavBarItem).SmallImageIndex = 1
+            navBarControl.Items(0).SmallImageIndex = 1
         End If
 
         If ValidSensorSelection() Then
-            CType(navBarControl.Items(1), NavBarItem).SmallImageIndex = 1
+            navBarControl.Items(1).SmallImageIndex = 1
         End If
 
         If ValidNavBarResults Then
-            CType(navBarControl.Items(2), NavBarItem).SmallImageIndex = 1
+            navBarControl.Items(2).SmallImageIndex = 1
         End If
 
         If ValidProjectInfo() Then
-            CType(navBarControl.Items(3), NavBarItem).SmallImageIndex = 1
+            navBarControl.Items(3).SmallImageIndex = 1
         End If
 
         If ValidCustomerInfo() Then
-            CType(navBarControl.Items(4), NavBarItem).SmallImageIndex = 1
+            navBarControl.Items(4).SmallImageIndex = 1
         End If
 
         ' Tab 8 is shown with tab 5 in group 3 and has no icon of its own, so it shares nav item
         ' 5.
         If SelectedNavBarControlIndex = 8 Then SelectedNavBarControlIndex = 5
 
-        CType(navBarControl.Items(SelectedNavBarControlIndex), NavBarItem).SmallImageIndex = 0
+        navBarControl.Items(SelectedNavBarControlIndex).SmallImageIndex = 0
 
     End Sub
 
@@ -596,10 +596,8 @@ Partial Public Class frmMain
         rpt.XrChart1.FillStyle.FillMode = FillMode.Solid
         rpt.XrChart1.Series("User Entered Flow Range").Visible = False
 
-        Dim diagram As New XYDiagram
-
         ' The chart's diagram must be an XYDiagram, or this assignment throws.
-        diagram = rpt.XrChart1.Diagram
+        Dim diagram As XYDiagram = rpt.XrChart1.Diagram
 
         diagram.AxisX.Strips(0).Visible = False
         diagram.AxisX.ConstantLines(3).Visible = False
@@ -639,9 +637,8 @@ Partial Public Class frmMain
 
         rpt.XrChart1.Series("User Entered Flow Range").Visible = False
 
-        Dim diagram As New XYDiagram
 
-        diagram = rpt.XrChart1.Diagram
+        Dim diagram As XYDiagram = rpt.XrChart1.Diagram
 
         diagram.AxisX.Strips(0).Visible = False
         diagram.AxisX.ConstantLines(3).Visible = False

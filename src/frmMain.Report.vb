@@ -10,7 +10,6 @@ Imports DevExpress.XtraGrid
 Imports System.Data.SqlClient
 Imports System.Math
 
-Imports Coriolis.Convert
 Imports Coriolis.modPublic
 
 Partial Public Class frmMain
@@ -39,7 +38,6 @@ Partial Public Class frmMain
         Dim ReynoldsSeries As DevExpress.XtraCharts.Series
         Dim columnText(8) As String
         Dim FlowRateUnits As String
-        Dim Radix_Sep As String = Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator.ToString()
 
         Metric = False
 
