@@ -71,7 +71,6 @@ AddMethodEqOrder:
 AnotherMaterial:
         'PipeMaterial
         Material = FormVariables.PipeMaterial
-        Material = FormVariables.PipeMaterial
         ' And binds tighter than Or, so this reads: not OTHER, or OTHER with no custom factor. The
         ' match ignores case.
         If UCase(Material) <> "OTHER" _

@@ -41,7 +41,7 @@ AddMethodEqOrder:
                 Select Case FormVariables.MeterBeta
                     Case "(V-10)"
                         If DB.BetaTable Is Nothing = False Then
-                            For i As Integer = 0 To CInt(DB.BetaTable.GetUpperBound(0))
+                            For i As Integer = 0 To DB.BetaTable.GetUpperBound(0)
                                 If FormVariables.PipeNominalSize = DB.BetaTable(i).Size Then
                                     m_Beta = DB.BetaTable(i).v10
                                     Exit For
@@ -50,7 +50,7 @@ AddMethodEqOrder:
                         End If
                     Case "(V-20)"
                         If DB.BetaTable Is Nothing = False Then
-                            For i As Integer = 0 To CInt(DB.BetaTable.GetUpperBound(0))
+                            For i As Integer = 0 To DB.BetaTable.GetUpperBound(0)
                                 If FormVariables.PipeNominalSize = DB.BetaTable(i).Size Then
                                     m_Beta = DB.BetaTable(i).v20
                                     Exit For
@@ -59,7 +59,7 @@ AddMethodEqOrder:
                         End If
                     Case "(V-38)"
                         If DB.BetaTable Is Nothing = False Then
-                            For i As Integer = 0 To CInt(DB.BetaTable.GetUpperBound(0))
+                            For i As Integer = 0 To DB.BetaTable.GetUpperBound(0)
                                 If FormVariables.PipeNominalSize = DB.BetaTable(i).Size Then
                                     m_Beta = DB.BetaTable(i).v38
                                     Exit For
@@ -68,7 +68,7 @@ AddMethodEqOrder:
                         End If
                     Case "(V-65)"
                         If DB.BetaTable Is Nothing = False Then
-                            For i As Integer = 0 To CInt(DB.BetaTable.GetUpperBound(0))
+                            For i As Integer = 0 To DB.BetaTable.GetUpperBound(0)
                                 If FormVariables.PipeNominalSize = DB.BetaTable(i).Size Then
                                     m_Beta = DB.BetaTable(i).v65
                                     Exit For
@@ -176,7 +176,7 @@ PitotTubeGetDaFromTable:
                 ' The first row matching both type and size supplies da; no match leaves da at 0
                 ' and so beta at 0.
                 If DB.PitotProperties Is Nothing = False Then
-                    For i As Integer = 0 To CInt(DB.PitotProperties.GetUpperBound(0))
+                    For i As Integer = 0 To DB.PitotProperties.GetUpperBound(0)
                         If TypeFromTable = DB.PitotProperties(i).Type _
                         And SizeFromTable = DB.PitotProperties(i).Size Then
                             dam = DB.PitotProperties(i).Kp_Diameter

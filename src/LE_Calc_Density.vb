@@ -157,10 +157,10 @@ Public Class LE_Calc_Density
                     modPublic.Results.Mgas = modPublic.FormVariables.MW
 
                 Case "SG"
-                    Dim Z As LE_Calc_Mgas = New LE_Calc_Mgas()
-                    ' Zgas holds the molecular weight here, and Zc holds the entered
-                    ' compressibility. Base has no entered compressibility, so Zc stays 0 for it.
-                    Zgas = Z.Mgas
+                    Dim Mg_Gas As LE_Calc_Mgas = New LE_Calc_Mgas()
+                    ' Zc holds the entered compressibility. Base has no entered compressibility,
+                    ' so Zc stays 0 for it.
+                    Mgas = Mg_Gas.Mgas
                     Dim Zc As Single
 
                     Select Case m_Condition
@@ -174,8 +174,8 @@ Public Class LE_Calc_Density
 
                     ' Real gas law: density = P × M / (constR0 × T × Z), with P in psia and T in
                     ' Rankine. The result is then converted to the selected unit.
-                    m_Density = P() * Zgas / (StringConst.constR0 * T() * Zc)
-                    m_Density = CSng(modPublic.ConvertDensityToSelectedUnits(m_Density))
+                    m_Density = P() * Mgas / (StringConst.constR0 * T() * Zc)
+                    m_Density = modPublic.ConvertDensityToSelectedUnits(m_Density)
                     modPublic.Results.DebugListAdd("6.1.2", m_Condition, "Gas Density (Custom SG Input)", m_Density)
 
                 Case "MW"
@@ -201,7 +201,7 @@ Public Class LE_Calc_Density
                     End Select
 
                     m_Density = P() * MW / (StringConst.constR0 * T() * Z)
-                    m_Density = CSng(modPublic.ConvertDensityToSelectedUnits(m_Density))
+                    m_Density = modPublic.ConvertDensityToSelectedUnits(m_Density)
                     modPublic.Results.DebugListAdd("6.1.2", m_Condition, "Gas Density (Custom MW Input)", m_Density)
             End Select
 
@@ -221,7 +221,7 @@ Public Class LE_Calc_Density
             CalcGasPv()
 
             m_Density = P() * Mgas / (StringConst.constR0 * T() * Zgas)
-            m_Density = CSng(modPublic.ConvertDensityToSelectedUnits(m_Density))
+            m_Density = modPublic.ConvertDensityToSelectedUnits(m_Density)
             modPublic.Results.DebugListAdd("6.1.2", m_Condition, "Gas Density (Standard Input)", m_Density)
         End If
 
@@ -319,7 +319,7 @@ Public Class LE_Calc_Density
             Dim Denominator As Single = Gamma * Omega * R * (1 - m_Acentric * Lambda)
 
             ' MW divided by the molar volume from the correlation gives the mass density.
-            m_Density = CSng(m_LiquidMW / Denominator)
+            m_Density = m_LiquidMW / Denominator
             ' Logged before conversion to the selected unit.
             modPublic.Results.DebugListAdd("6.1.1", m_Condition, "Liquid Density (Standard Input)", m_Density)
 

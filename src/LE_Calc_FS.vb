@@ -109,23 +109,23 @@ Public Class LE_Calc_FS
         '  Temperature factor
         ' ****
         'This function follows FlowCalc_REF.pdf page: 54
-        Dim TfR As Single
+        Dim TemperatureFactor As Single
 
         Select Case m_Condition
             Case Condition.Min
                 ' Ftf = sqrt(Tb / Tf); if the base were 519.67 °R, a flow at 579.67 °R would
                 ' give sqrt(0.8965) ≈ 0.9468.
-                TfR = Math.Sqrt(constTbR / ConvertToR(FormVariables.TemperatureMin))
+                TemperatureFactor = Math.Sqrt(constTbR / ConvertToR(FormVariables.TemperatureMin))
             Case Condition.Norm
-                TfR = Math.Sqrt(constTbR / ConvertToR(FormVariables.TemperatureNorm))
+                TemperatureFactor = Math.Sqrt(constTbR / ConvertToR(FormVariables.TemperatureNorm))
             Case Condition.Max
-                TfR = Math.Sqrt(constTbR / ConvertToR(FormVariables.TemperatureMax))
+                TemperatureFactor = Math.Sqrt(constTbR / ConvertToR(FormVariables.TemperatureMax))
         End Select
 
-        Results(m_Condition).Ftf = TfR
+        Results(m_Condition).Ftf = TemperatureFactor
 
-        Results.DebugListAdd("12.3.1", m_Condition, "Ftf", TfR)
-        Return TfR
+        Results.DebugListAdd("12.3.1", m_Condition, "Ftf", TemperatureFactor)
+        Return TemperatureFactor
     End Function
 
     Private Function Fz() As Single

@@ -71,24 +71,23 @@ Public Class LE_Calc_FlowRate
                 m_FlowRate = FormVariables.FlowMax
         End Select
 
-        Dim tmpForm As clsFormVariables = FormVariables
         Dim Pa As Single
         Dim Ta As Single
         Dim Qn As Single
 
         ' Pressure is converted to psia and temperature to °R so they match the base
         ' constants.
-        If tmpForm.CustomFluidProperties Then 'Change from Standard to Actual
+        If FormVariables.CustomFluidProperties Then 'Change from Standard to Actual
             Select Case m_Condition
                 Case Condition.Min
-                    Pa = ConvertToPSIA(tmpForm.PressureMin)
-                    Ta = ConvertToR(tmpForm.TemperatureMin)
+                    Pa = ConvertToPSIA(FormVariables.PressureMin)
+                    Ta = ConvertToR(FormVariables.TemperatureMin)
                 Case Condition.Norm
-                    Pa = ConvertToPSIA(tmpForm.PressureNorm)
-                    Ta = ConvertToR(tmpForm.TemperatureNorm)
+                    Pa = ConvertToPSIA(FormVariables.PressureNorm)
+                    Ta = ConvertToR(FormVariables.TemperatureNorm)
                 Case Condition.Max
-                    Pa = ConvertToPSIA(tmpForm.PressureMax)
-                    Ta = ConvertToR(tmpForm.TemperatureMax)
+                    Pa = ConvertToPSIA(FormVariables.PressureMax)
+                    Ta = ConvertToR(FormVariables.TemperatureMax)
             End Select
 
 
@@ -111,7 +110,6 @@ Public Class LE_Calc_FlowRate
 
         End If
 
-        tmpForm = Nothing
     End Sub
 
 #End Region

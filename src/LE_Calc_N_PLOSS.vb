@@ -170,10 +170,6 @@ Public Class LE_Calc_N_PLOSS
     Private Sub EquationA()
         'Class Equations 2 & 3; Density or Specific Volume
 
-        Dim valueC1 As Single = C1()
-        Dim valueC2 As Single = C2()
-        Dim valueC3 As Single = C3()
-        Dim valueC6 As Single = C6()
         Dim z As Single = Math.Sqrt(g_pwb())
 
         m_N = m_Nbase * Math.Sqrt(g_pwb()) * C1() * C2() * C6() ^ 2 * Math.Sqrt(C3())

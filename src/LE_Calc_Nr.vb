@@ -148,10 +148,6 @@ Public Class LE_Calc_Nr
     Private Sub EquationA() 'CF=1
 
         'Class Equations 2 & 3; Specific Gravity or Molecular Weight
-        Dim valueC1 As Single = C1()
-        Dim valueC2 As Single = C2()
-        Dim valueC6 As Single = C6()
-        Dim valueC7 As Single = C7()
 
         ' Base form shared by every equation: m_NrBase divided by C1 * C2 * C6 * C7.
         m_Nr = m_NrBase / (C1() * C2() * C6() * C7())
@@ -184,10 +180,6 @@ Public Class LE_Calc_Nr
         'Class Equations 4 & 5 ; Specific Gravity & Molecular Weight
         m_Nr = m_NrBase / (C1() * C2() * C6() * C7()) * (m_Mair / constR0)
 
-        Dim valueC1 As Single = C1()
-        Dim valueC2 As Single = C2()
-        Dim valueC6 As Single = C6()
-        Dim valueC7 As Single = C7()
     End Sub
     ''' <summary>
     ''' Scales the base form by 1 / constR0.

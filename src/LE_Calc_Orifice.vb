@@ -236,8 +236,8 @@ Public Class LE_Calc_Df_Pipe
 
     Private Sub Calculate_Df()
 
-        Dim tmpAf As LE_Calc_Fa = New LE_Calc_Fa(m_Condition)
-        Dim tmpFaD_Pipe As Single = tmpAf.FaD_Pipe
+        Dim tmpFa As LE_Calc_Fa = New LE_Calc_Fa(m_Condition)
+        Dim tmpFaD_Pipe As Single = tmpFa.FaD_Pipe
 
         ' Example: CoriolisID 10 with FaD_Pipe 1.000925 gives Df 10.00925.
         m_Df = FormVariables.CoriolisID * tmpFaD_Pipe

@@ -86,7 +86,7 @@ Public Class LE_Calc_Tr
         'Collect Tc
         If Not DB.GasProperties Is Nothing Then
             For i = 0 To DB.GasProperties.GetUpperBound(0)
-                If FormVariables.FluidType = DB.GasProperties(i).Name1 AndAlso FormVariables.FluidType = DB.GasProperties(i).Name1 Then 'to sort between
+                If FormVariables.FluidType = DB.GasProperties(i).Name1 Then 'to sort between
                     ' With custom properties the first row of the matching fluid type supplies Tc;
                     ' otherwise FluidName must also equal Name2.
                     If FormVariables.CustomFluidProperties Then
@@ -103,7 +103,7 @@ Public Class LE_Calc_Tr
         'Collect Tc
         If Not DB.LiquidProperties Is Nothing Then
             For i = 0 To DB.LiquidProperties.GetUpperBound(0)
-                If FormVariables.FluidType = DB.LiquidProperties(i).Name1 AndAlso FormVariables.FluidType = DB.LiquidProperties(i).Name1 Then
+                If FormVariables.FluidType = DB.LiquidProperties(i).Name1 Then
                     If FormVariables.CustomFluidProperties Then
                         Return DB.LiquidProperties(i).Tc
                     ElseIf FormVariables.FluidName = DB.LiquidProperties(i).Name2 Then

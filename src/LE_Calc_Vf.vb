@@ -46,11 +46,10 @@ Public Class LE_Calc_Vf
 
     Public ReadOnly Property Vf() As Single
         Get
-            Dim V As Single
             Results.CallTotal += 1
             If Results.CallTotal > Results.CallTotalLimit Then
                 ' Past the call limit this returns 0, not the cached value.
-                Return V
+                Return 0
             End If
             Results.DebugAddEqOrder("V PROPERTY")
             Return Results(m_Condition).V

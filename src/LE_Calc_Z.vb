@@ -63,11 +63,10 @@ Public Class LE_Calc_Z
 
     Public ReadOnly Property Z() As Single
         Get
-            Dim ZValue As Single
             Results.CallTotal += 1
             If Results.CallTotal > Results.CallTotalLimit Then
                 ' Past the call limit this returns 0, not the cached value.
-                Return ZValue
+                Return 0
             End If
 
             Results.DebugAddEqOrder("Z PROPERTY")
@@ -119,7 +118,7 @@ Public Class LE_Calc_Z
 
             ' water steam table
 
-            Dim Pa, Tk, RHO As Single
+            Dim Pa, TRankine, RHO As Single
 
             ' Density is fetched before the condition is examined, so it is also computed for
             ' Base, where Z is fixed at 1.
@@ -132,17 +131,17 @@ Public Class LE_Calc_Z
 
                 Case Condition.Min
 
-                    Tk = ConvertToR(FormVariables.TemperatureMin)
+                    TRankine = ConvertToR(FormVariables.TemperatureMin)
                     Pa = ConvertToPSIA(FormVariables.PressureMin)
 
                 Case Condition.Norm
 
-                    Tk = ConvertToR(FormVariables.TemperatureNorm)
+                    TRankine = ConvertToR(FormVariables.TemperatureNorm)
                     Pa = ConvertToPSIA(FormVariables.PressureNorm)
 
                 Case Condition.Max
 
-                    Tk = ConvertToR(FormVariables.TemperatureMax)
+                    TRankine = ConvertToR(FormVariables.TemperatureMax)
                     Pa = ConvertToPSIA(FormVariables.PressureMax)
 
                 Case Condition.Base
@@ -153,7 +152,7 @@ Public Class LE_Calc_Z
 
             End Select
 
-            ' water steam table for Tk (R) and Pa (psia)
+            ' water steam table for TRankine (R) and Pa (psia)
 
             RHO = ConvertDensityToLbmFt3(RHO)
 
@@ -161,7 +160,7 @@ Public Class LE_Calc_Z
 
             ' Z = P·M/(R·T·ρ) with P in psia, T in °R and ρ in lbm/ft3, so constR0 and MW_WATER
             ' must use matching units. If ρ equals P·M/(R·T), Z is exactly 1.
-            m_Z = Pa * MW_WATER / (StringConst.constR0 * Tk * RHO)
+            m_Z = Pa * MW_WATER / (StringConst.constR0 * TRankine * RHO)
 
         Else
 
@@ -188,19 +187,19 @@ Public Class LE_Calc_Z
     Private Sub CalculateAlpha_Zeta()
         ' ok
         Dim calcTR As New LE_Calc_Tr(CInt(m_Condition))
-        Dim uptokenA, uptokenB, uptokenC, uptokenD, Zeta, Tr, uptokenE As Single
+        Dim uptokenA, Theta, uptokenC, uptokenD, Zeta, Tr, Acentric As Single
 
         Tr = calcTR.Tr
 
         ' Acentric factor ω. An unmatched fluid gives 0.
-        uptokenE = LookUpAcentricFactor()
+        Acentric = LookUpAcentricFactor()
 
         Select Case m_Z_CalcMethod
 
             Case CalcMethod.Peng_Robinson
 
                 ' Define AB tokens
-                uptokenB = 1
+                Theta = 1
                 ' κ = 0.37464 + 1.54226ω − 0.26992ω² and α = (1 + κ(1 − √Tr))². For example, ω = 0
                 ' and Tr = 0.81 give κ = 0.37464 and α = 1.037464² ≈ 1.0763.
                 uptokenC = 0.37464
@@ -208,22 +207,22 @@ Public Class LE_Calc_Z
                 uptokenA = -0.26992
 
                 ' define Zeta token
-                Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                Zeta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
                 ' define alpha token
-                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 2
+                m_Alpha = (Theta + Zeta * (1 - Tr ^ 0.5)) ^ 2
 
 
             Case CalcMethod.Peng_Robinson_Gassem
 
                 ' Define AB tokens
-                uptokenB = 1
+                Theta = 1
                 uptokenC = 0.134
                 uptokenD = 0.508
                 uptokenA = -0.0467
 
                 ' define Zeta token
-                Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                Zeta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
                 ' define alpha token
                 m_Alpha = Math.Exp((2 + 0.836 * Tr) * (1 - Tr ^ Zeta))
@@ -231,7 +230,7 @@ Public Class LE_Calc_Z
             Case CalcMethod.Redlich_Kwong
 
                 ' Define AB tokens
-                uptokenB = 1
+                Theta = 1
                 Zeta = 1
                 ' There is no acentric term: α = 1/√Tr, so Tr = 0.81 gives about 1.111.
                 m_Alpha = 1 / Tr ^ 0.5
@@ -240,45 +239,45 @@ Public Class LE_Calc_Z
             Case CalcMethod.Soave_Redlich_Kwong
 
                 ' Define AB tokens
-                uptokenB = 1
+                Theta = 1
                 uptokenC = 0.48
                 uptokenD = 1.574
                 uptokenA = -0.176
 
                 ' define Zeta token
-                Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                Zeta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
                 ' define alpha token
-                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 2
+                m_Alpha = (Theta + Zeta * (1 - Tr ^ 0.5)) ^ 2
 
 
             Case CalcMethod.API_SRK
 
                 ' Define AB tokens
-                uptokenB = 1
+                Theta = 1
                 uptokenC = 0.452413
                 uptokenD = 1.30982
                 uptokenA = -0.295937
 
                 ' define Zeta token
-                Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                Zeta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
                 ' define alpha token
-                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 2
+                m_Alpha = (Theta + Zeta * (1 - Tr ^ 0.5)) ^ 2
 
             Case CalcMethod.Patel_Teja
 
                 ' Define AB tokens for alpha
-                uptokenB = 1
+                Theta = 1
                 uptokenC = 0.452413
                 uptokenD = 1.30982
                 uptokenA = -0.295937
 
                 ' define Zeta token
-                Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                Zeta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
                 ' define alpha token
-                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 2
+                m_Alpha = (Theta + Zeta * (1 - Tr ^ 0.5)) ^ 2
 
                 ' redefine tokens
 
@@ -288,7 +287,7 @@ Public Class LE_Calc_Z
                 uptokenA = -0.0211947
 
                 ' A second quadratic in ω, kept in m_Zeta for the omega cubic.
-                m_Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                m_Zeta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
             Case CalcMethod.Esmaeilzadeh_Roshanfekr
 
@@ -298,7 +297,7 @@ Public Class LE_Calc_Z
                 uptokenA = -0.0081174
 
                 ' define Theta token
-                uptokenB = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                Theta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
                 ' Define AB tokens for alpha
                 uptokenC = 0.44001076
@@ -306,10 +305,10 @@ Public Class LE_Calc_Z
                 uptokenA = -0.4710752
 
                 ' define Zeta token
-                Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                Zeta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
                 ' define alpha token
-                m_Alpha = (uptokenB + Zeta * (1 - Tr ^ 0.5)) ^ 2
+                m_Alpha = (Theta + Zeta * (1 - Tr ^ 0.5)) ^ 2
 
                 ' Define AB tokens for zeta   
                 uptokenC = 0.3284438
@@ -317,7 +316,7 @@ Public Class LE_Calc_Z
                 uptokenA = 0.0078711
 
                 ' define Zeta token
-                m_Zeta = uptokenC + uptokenD * uptokenE + uptokenA * uptokenE ^ 2
+                m_Zeta = uptokenC + uptokenD * Acentric + uptokenA * Acentric ^ 2
 
         End Select
 
@@ -329,16 +328,16 @@ Public Class LE_Calc_Z
     ''' </summary>
     Private Sub GetOmegas_CalculateABCfactors()
 
-        Dim Zeta, Omega_a, Omega_b, Omega_c, tokenA, tokenB, tokenC, tokenD, tokenE As Single
+        Dim Zeta, Omega_a, Omega_b, Omega_c, Pr, Tr, tokenC, tokenD, tokenE As Single
 
         Zeta = m_Zeta
 
         Dim calctr As New LE_Calc_Tr(CInt(m_Condition))
-        ' tokenB holds Tr and tokenA holds Pr.
-        tokenB = calctr.Tr
+        ' Tr holds Tr and Pr holds Pr.
+        Tr = calctr.Tr
 
         Dim calcpr As New LE_Calc_Pr(CInt(m_Condition))
-        tokenA = calcpr.Pr
+        Pr = calcpr.Pr
 
 
         Select Case m_Z_CalcMethod
@@ -409,9 +408,9 @@ Public Class LE_Calc_Z
         End Select
 
         ' CALCULATE: A, B, C (if applicable)                 
-        m_A = Omega_a * (tokenA / tokenB ^ 2) * m_Alpha
-        m_B = Omega_b * (tokenA / tokenB)
-        m_C = Omega_c * (tokenA / tokenB)
+        m_A = Omega_a * (Pr / Tr ^ 2) * m_Alpha
+        m_B = Omega_b * (Pr / Tr)
+        m_C = Omega_c * (Pr / Tr)
 
 
     End Sub
@@ -518,7 +517,7 @@ Public Class LE_Calc_Z
 
         ' Newton-Raphson method for solving non-linear equations
 
-        Dim ZGuess, dZ, ZGuessNew, Fz, FPz, epsilon, Omega As Single
+        Dim ZGuess, dZ, ZGuessNew, Fz, FPz, epsilon As Single
         Dim i As Integer = 0
 
         'Step 1 - Guess value to initiate
@@ -553,9 +552,7 @@ Public Class LE_Calc_Z
 
         Loop Until i > 100
 
-        Omega = ZGuess
-
-        Return Omega
+        Return ZGuess
 
     End Function
 

@@ -64,10 +64,10 @@ Public Class LE_Calc_hf
 
             Case "Coin Segmented Wedge"
 
-                Dim tmpAf As LE_Calc_Fa = New LE_Calc_Fa(m_Condition)
+                Dim tmpFa As LE_Calc_Fa = New LE_Calc_Fa(m_Condition)
 
-                Dim tmpFaD_Pipe As Single = tmpAf.FaD_Pipe
-                Dim tmpFad_Primary As Single = tmpAf.Fad_Primary
+                Dim tmpFaD_Pipe As Single = tmpFa.FaD_Pipe
+                Dim tmpFad_Primary As Single = tmpFa.Fad_Primary
 
                 Dim tmpD As LE_Calc_D = New LE_Calc_D()
                 Dim D As Single = tmpD.D
