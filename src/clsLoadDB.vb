@@ -19,19 +19,14 @@ Public Class clsLoadDB
     ''' order in the file.
     ''' </summary>
     Public Sub Fill()
-        Dim tmpText As String
         Dim arrText() As String
         Dim res As String()
         Dim oldcultInfo As Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Dim EnglishCultureInfo As New Globalization.CultureInfo("en-US")
         Dim sr As StreamReader
-        Dim linecount As Integer
-        Dim tabletype As String = ""
-        Dim pipetable As String()
+        Dim sizeCodes As String()
         Dim up_pipetable As Integer
-        Dim ScheduleList As String()
-        Dim up_schedulelist As Integer
-        Dim l As Short
+        Dim pipeTableSize As Short
         Dim type As String = ""
         Dim delimStr As String = ","
         Dim delimiter As Char() = delimStr.ToCharArray()
@@ -275,7 +270,7 @@ Public Class clsLoadDB
                         End With
                         AddProperty(pdf)
                     Case "PIPETABLESIZE"
-                        l = ConvertInt16(arrText(1))
+                        pipeTableSize = ConvertInt16(arrText(1))
                     Case "nMATERIAL"
                         Dim mat As New clsPipeMaterial
                         With mat
@@ -303,12 +298,12 @@ Public Class clsLoadDB
                         ' This copies fields 1..last into a zero-based array. For example,
                         ' "PIPETBL1SIZECODE,A,B,C" has upper bound 3 and gives {"A","B","C"}. A
                         ' line holding only the tag leaves a single Nothing element.
-                        pipetable = New String(0) {}
+                        sizeCodes = New String(0) {}
                         For xx = 1 To up_pipetable
-                            ReDim Preserve pipetable(xx - 1)
-                            pipetable(xx - 1) = arrText(xx)
+                            ReDim Preserve sizeCodes(xx - 1)
+                            sizeCodes(xx - 1) = arrText(xx)
                         Next xx
-                        DB.PipeTable.SizeCodeArray = pipetable
+                        DB.PipeTable.SizeCodeArray = sizeCodes
                     Case "PIPETBL1"
                         Dim arrTab As Single()
                         ' Same copy as the size-code row, but converted to Single. For example,
@@ -407,7 +402,6 @@ Public Class clsLoadDB
         Dim i As Integer
         If DB.GasProperties Is Nothing Then i = 0 Else i = DB.GasProperties.GetUpperBound(0) + 1
         ReDim Preserve DB.GasProperties(i)
-        DB.GasProperties(i) = New clsGasProperty
         DB.GasProperties(i) = tmpGasProp
     End Sub
     ''' <summary>
@@ -418,77 +412,66 @@ Public Class clsLoadDB
         Dim i As Integer
         If DB.LiquidProperties Is Nothing Then i = 0 Else i = DB.LiquidProperties.GetUpperBound(0) + 1
         ReDim Preserve DB.LiquidProperties(i)
-        DB.LiquidProperties(i) = New clsLiquidProperty
         DB.LiquidProperties(i) = tmpLiquidProp
     End Sub
     Private Sub AddFlowParameter(ByRef tmpFlowParam As clsFlowParameter)
         Dim i As Integer
         If DB.FlowParameters Is Nothing Then i = 0 Else i = DB.FlowParameters.GetUpperBound(0) + 1
         ReDim Preserve DB.FlowParameters(i)
-        DB.FlowParameters(i) = New clsFlowParameter
         DB.FlowParameters(i) = tmpFlowParam
     End Sub
     Private Sub AddPressureParameter(ByRef tmpPresParam As clsPressureParameter)
         Dim i As Integer
         If DB.PressureParameters Is Nothing Then i = 0 Else i = DB.PressureParameters.GetUpperBound(0) + 1
         ReDim Preserve DB.PressureParameters(i)
-        DB.PressureParameters(i) = New clsPressureParameter
         DB.PressureParameters(i) = tmpPresParam
     End Sub
     Private Sub AddDPPressureParameter(ByRef tmpDPPresParam As clsDPpressureParameter)
         Dim i As Integer
         If DB.DPpressureParameters Is Nothing Then i = 0 Else i = DB.DPpressureParameters.GetUpperBound(0) + 1
         ReDim Preserve DB.DPpressureParameters(i)
-        DB.DPpressureParameters(i) = New clsDPpressureParameter
         DB.DPpressureParameters(i) = tmpDPPresParam
     End Sub
     Private Sub AddDensityParameter(ByRef tmpDensityParam As clsDensityParameter)
         Dim i As Integer
         If DB.DensityParameters Is Nothing Then i = 0 Else i = DB.DensityParameters.GetUpperBound(0) + 1
         ReDim Preserve DB.DensityParameters(i)
-        DB.DensityParameters(i) = New clsDensityParameter
         DB.DensityParameters(i) = tmpDensityParam
     End Sub
     Private Sub AddVelocityParameter(ByRef tmpVelParam As clsVelocityParameter)
         Dim i As Integer
         If DB.VelocityParameters Is Nothing Then i = 0 Else i = DB.VelocityParameters.GetUpperBound(0) + 1
         ReDim Preserve DB.VelocityParameters(i)
-        DB.VelocityParameters(i) = New clsVelocityParameter
         DB.VelocityParameters(i) = tmpVelParam
     End Sub
     Private Sub AddViscosityParameter(ByRef tmpviscosityParam As clsViscosityParameter)
         Dim i As Integer
         If DB.ViscosityParameters Is Nothing Then i = 0 Else i = DB.ViscosityParameters.GetUpperBound(0) + 1
         ReDim Preserve DB.ViscosityParameters(i)
-        DB.ViscosityParameters(i) = New clsViscosityParameter
         DB.ViscosityParameters(i) = tmpviscosityParam
     End Sub
     Private Sub AddMeterSizeProperty(ByRef tmpMeterSize As clsMeterSize)
         Dim i As Integer
         If DB.MeterSizes Is Nothing Then i = 0 Else i = DB.MeterSizes.GetUpperBound(0) + 1
         ReDim Preserve DB.MeterSizes(i)
-        DB.MeterSizes(i) = New clsMeterSize
         DB.MeterSizes(i) = tmpMeterSize
     End Sub
     Private Sub AddCoriolisProperty(ByRef tmpCoriolisProp As clsCoriolisProperty)
         Dim i As Integer
         If DB.CoriolisProperties Is Nothing Then i = 0 Else i = DB.CoriolisProperties.GetUpperBound(0) + 1
         ReDim Preserve DB.CoriolisProperties(i)
-        DB.CoriolisProperties(i) = New clsCoriolisProperty
         DB.CoriolisProperties(i) = tmpCoriolisProp
     End Sub
     Private Sub AddPDFtableRow(ByRef tmpPDFtable As clsPDFtable)
         Dim i As Integer
         If DB.PDFtable Is Nothing Then i = 0 Else i = DB.PDFtable.GetUpperBound(0) + 1
         ReDim Preserve DB.PDFtable(i)
-        DB.PDFtable(i) = New clsPDFtable
         DB.PDFtable(i) = tmpPDFtable
     End Sub
     Private Sub AddBetaTableRow(ByRef tmpBetaTable As clsBetaTable)
         Dim i As Integer
         If DB.BetaTable Is Nothing Then i = 0 Else i = DB.BetaTable.GetUpperBound(0) + 1
         ReDim Preserve DB.BetaTable(i)
-        DB.BetaTable(i) = New clsBetaTable
         DB.BetaTable(i) = tmpBetaTable
     End Sub
     ''' <summary>
@@ -498,7 +481,6 @@ Public Class clsLoadDB
         Dim i As Integer
         If DB.PitotProperties Is Nothing Then i = 0 Else i = DB.PitotProperties.GetUpperBound(0) + 1
         ReDim Preserve DB.PitotProperties(i)
-        DB.PitotProperties(i) = New clsPitot
         DB.PitotProperties(i) = tmpMeter
     End Sub
 
@@ -509,7 +491,6 @@ Public Class clsLoadDB
         Dim i As Integer
         If DB.NonPitotProperties Is Nothing Then i = 0 Else i = DB.NonPitotProperties.GetUpperBound(0) + 1
         ReDim Preserve DB.NonPitotProperties(i)
-        DB.NonPitotProperties(i) = New clsNonPitotMeters
         DB.NonPitotProperties(i) = tmpMeter
     End Sub
 
@@ -520,7 +501,6 @@ Public Class clsLoadDB
         Dim i As Integer
         If DB.IO Is Nothing Then i = 0 Else i = DB.IO.GetUpperBound(0) + 1
         ReDim Preserve DB.IO(i)
-        DB.IO(i) = New clsIO
         DB.IO(i) = tmpIO
     End Sub
 #End Region

@@ -76,7 +76,6 @@ Public Class clsResults
         Max.Clear()
         Base.Clear()
         FlowEquation = 0
-        FlowEquation = 0
         Beta = 0
         D = 0
         h = 0

@@ -491,9 +491,7 @@ Public Module modPublic
             Value = Math.Round(Value, Digits - Position + 1)
             FormattedNumber = Value.ToString
         Else
-            Dim L As Long
-            L = CLng(Number)
-            FormattedNumber = L
+            FormattedNumber = CLng(Number)
         End If
         ' Strings longer than 11 characters switch to scientific form with Digits - 1 decimals.
         If FormattedNumber.Length > 11 Then
