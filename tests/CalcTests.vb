@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' The calculation engine as frmMain drives it: Calculate, FindGridErrors and CalculateDPcurve set
 ''' FormVariables and Results and build the LE_Calc classes in this order.
@@ -7,9 +5,6 @@ Imports System.IO
 <Collection("Program state")>
 Public Class CalcTests
 
-    ''' <summary>The shipped database through the program's own loader, once. Fill reads it beside the
-    ''' running exe (Application.StartupPath); a missing file would open Fill's message box, so it is
-    ''' checked first.</summary>
     ''' <summary>The inputs as ReadForm leaves them: one operating point, min and max copied from norm.</summary>
     Private Shared Function Form(Medium As String, Fluid As String, UnitsFlow As String, FlowMin As Single, FlowMax As Single,
                                  PressureGauge As Single, TemperatureF As Single) As clsFormVariables

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' J9 (meter form quick view with the Options tab's flow unit) and J10 (print preview), driven
+''' The meter form quick view with the Options tab's flow unit, and the print preview, driven
 ''' through frmMain under Xvfb: water 100 to 800 lb/h, the first suitable model, the graph viewed.
 ''' </summary>
 <Collection("Program state")>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Steam (job J4) and clsSteam against IAPWS-IF97 values computed beforehand with python3-iapws
+''' Steam and clsSteam against IAPWS-IF97 values computed beforehand with python3-iapws
 ''' 1.5.2 (IAPWS97, _Backward3_sat_v_P, _Viscosity).
 ''' </summary>
 <Collection("Program state")>
@@ -20,7 +20,7 @@ Public Class SteamTests
     ''' The fluid page's steam inputs in °C, bar (absolute), kg/m3 and cP, as ReadForm fills them.
     ''' </summary>
     <Fact>
-    Public Sub SteamJob_DensityViscosityAndSaturationBackCalcInUserUnits()
+    Public Sub SteamPage_DensityViscosityAndSaturationBackCalcInUserUnits()
         DatabaseTests.LoadShippedDatabase()
         FormVariables = New clsFormVariables With {.FluidMedium = "Steam", .FluidType = "Superheated Steam",
             .UnitsTemperature = "°C", .UnitsPressure = "bar", .UnitsDensity = "kg/m³", .UnitsViscosity = "cP",
