@@ -20,7 +20,7 @@ Partial Public Class frmMain
         Dim FlowMinStrip As Single, FlowMaxStrip As Single
         Dim CurrentFlowStrip As Double
         Dim DPlimit  As Double, CutOffFlow  As Double
-        Dim CutoffDP As Single
+        Dim ZeroStabilityTerm As Single
         Dim MaxRange As Single
         Dim FlowLmh2o As Double
         Dim Loop1 As Integer
@@ -72,7 +72,7 @@ Partial Public Class frmMain
         End If
 
         'Find Abs Error
-        CutoffDP = ZST * MeterTurndown
+        ZeroStabilityTerm = ZST * MeterTurndown
         FlowMinFt3m = ConvertFlowToFt3m_Lbm(FormVariables.FlowMin)
         FlowMaxFt3m = ConvertFlowToFt3m_Lbm(FormVariables.FlowMax)
 
@@ -110,11 +110,11 @@ Partial Public Class frmMain
             FlowMinStrip = FlowMinStrip * DensityRatio
 
         End If
-        ' Error is CutoffDP divided by flow plus Accuracy. Example: ZeroStability 0.1 and MaxLbm
-        ' 20 give CutoffDP 2; at flow 10 with Accuracy 0.1 the error is 0.2 + 0.1 = 0.3. A zero
-        ' flow gives Single Infinity rather than an exception.
-        CurrentError = (CutoffDP / FlowMinFt3m) + Accuracy
-        ErrorHigh = (CutoffDP / FlowMaxFt3m) + Accuracy
+        ' Error is ZeroStabilityTerm divided by flow plus Accuracy. Example: ZeroStability 0.1 and
+        ' MaxLbm 20 give ZeroStabilityTerm 2; at flow 10 with Accuracy 0.1 the error is 0.2 + 0.1 =
+        ' 0.3. A zero flow gives Single Infinity rather than an exception.
+        CurrentError = (ZeroStabilityTerm / FlowMinFt3m) + Accuracy
+        ErrorHigh = (ZeroStabilityTerm / FlowMaxFt3m) + Accuracy
 
         'Set error values
         lblMinError.Text = Format(CurrentError, "±0.00")
@@ -129,7 +129,7 @@ Partial Public Class frmMain
         ' leaves CutOffFlow and CurrentFlowStrip at 0 for the constant lines.
         If MaxRange <> 0 And MaxGraphFlow <> 0 Then
             For GraphFlow = MaxGraphFlow To MaxRange Step StepDP
-                CurrentError = (CutoffDP / FlowLmh2o) + Accuracy
+                CurrentError = (ZeroStabilityTerm / FlowLmh2o) + Accuracy
                 ' Series IDs: 1 and 2 are the plus and minus error band, 3 is pressure loss and 8
                 ' is Reynolds. All four share the same flow value.
                 GraphPointsArray.Add(New clsChartPoint(1, GraphFlow, CurrentError))
